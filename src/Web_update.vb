@@ -1,0 +1,120 @@
+Imports System.Net.WebRequest
+Imports System.Net
+Imports System.Net.HttpWebRequest
+Imports System.Net.HttpWebResponse
+Imports System.Windows.Forms
+Imports System.IO
+
+Class Web_update
+
+    Dim version As String
+    Public Shared Downuri As String
+
+
+
+    '########################
+    ' Main Functions
+    '#########################
+
+    'checks the web for a newer version of the system
+
+    Public Shared Sub NewVersion()
+
+        Dim uri As String =
+        "http://www.updates.example/OrgAnaLiteVersion.html"
+        Downuri = "http://www.updates.example/"
+
+        Dim receivedNewVersion As Integer
+
+        ' The buffer holds 100001 bytes, and reading stops when it is full or the stream ends, so
+        ' any longer page is cut off at that size.
+        Dim data(100000) As Byte
+        Dim bytesToRead As Integer = data.Length
+        Dim offset As Integer = 0
+
+        Dim count As Integer
+
+        Dim rMsgga As System.String = ""
+        Dim boxstyle As MsgBoxStyle = MsgBoxStyle.OkOnly
+        Dim Tit999 As String = "ORGANON ANALYSIS Lite"
+        Dim xxx As MsgBoxResult
+
+        ' Constructs the HTTP request for the specified
+        ' Internet resource.
+        Dim req As System.Net.HttpWebRequest
+        Try
+            req = System.Net.WebRequest.Create(uri.ToString)
+        Catch e As System.Exception
+            ' On failure the message is shown and the check ends without writing version.txt.
+            xxx = MsgBox(e.Message, boxstyle, Tit999)
+            Exit Sub
+        End Try
+
+        ' Send the HTTP request to the server and return
+        ' the HTTP response to a new instance of 
+        ' System.Net.HttpWebResponse.
+        Dim resp As System.Net.HttpWebResponse
+        Try
+            resp = req.GetResponse
+        Catch e As System.Exception
+            xxx = MsgBox(e.Message, boxstyle, Tit999)
+            Exit Sub
+        End Try
+
+        ' Gets the response's stream.
+        Dim responseStream As System.IO.Stream = resp.GetResponseStream()
+
+        ' While there are bytes left to read.
+        Do While bytesToRead > 0
+
+            ' Reads a block of bytes into the buffer.
+            count = responseStream.Read(data, offset, bytesToRead)
+            ' Read returns 0 only at the end of the stream.
+            If count = 0 Then
+                Exit Do
+            End If
+
+            offset += count
+            bytesToRead -= count
+
+        Loop
+
+        ' Create the file.
+        Dim ive As New FileStream("version.txt", FileMode.OpenOrCreate, FileAccess.Write)
+
+        ' Only the offset bytes actually received are written. OpenOrCreate does not shorten an
+        ' existing file.
+        ive.Write(data, 0, offset)
+
+        ' Close the stream object.
+        responseStream.Close()
+
+        ive.Close()
+
+
+        Dim streamReader As New StreamReader("version.txt")
+
+        receivedNewVersion = streamReader.ReadToEnd().Replace(".", "").Substring(0, 4)
+
+        streamReader.Close()
+
+
+        If (receivedNewVersion > CInt(Application.ProductVersion.Replace(".", ""))) Then
+            rMsgga = "Η έκδοση που λειτουργεί είναι -> version:" + CInt(Application.ProductVersion.Replace(".", "")).ToString + Environment.NewLine + "Η νέα έκδοση  είναι -> version:" + (receivedNewVersion).ToString
+            xxx = MsgBox(rMsgga, boxstyle, Tit999)
+            Dialog_Info1.ShowDialog()
+        Else
+            rMsgga = "Δεν υπάρχουν ενημερώσεις" + Environment.NewLine + "Η έκδοση που λειτουργεί είναι -> version:" + CInt(Application.ProductVersion.Replace(".", "")).ToString + Environment.NewLine
+            xxx = MsgBox(rMsgga, boxstyle, Tit999)
+        End If
+        'remove it 
+        Dim StartupPath1 As String = System.Windows.Forms.Application.StartupPath()
+        Dim FileName1 As String = StartupPath1 & "\version.txt"
+        If IO.File.Exists(FileName1) Then
+            IO.File.Delete(FileName1)
+        End If
+
+
+    End Sub
+
+End Class
