@@ -650,6 +650,13 @@ VisErr5:
         ' Reset after the refresh, because its automatic selection sets it to True.
         UpDateIndex = False
     End Sub
+    ''' <summary>
+    ''' Brings the counter boxes in line with the lists after a visit is stored or removed.
+    ''' </summary>
+    Private Sub IncChngbx()
+        TxtCntSmpt.Text = LstSymptoms.Items.Count
+        TxtCntPrsc.Text = LstPrescription.Items.Count
+    End Sub
     Private Sub BtnStorVisit_Click(sender As Object, e As EventArgs) Handles BtnStorVisit.Click
 
         BtnStorVisit.Enabled = False
