@@ -142,7 +142,12 @@ Module [Global]
     Public Sub DisableCloseButton(ByVal hwnd As IntPtr)
 
         ' Get the handle to the System Menu.
-        Dim sysMenu As IntPtr = GetSystemMenu(hwnd, 0)
+        Dim sysMenu As IntPtr
+        Try
+            sysMenu = GetSystemMenu(hwnd, 0)
+        Catch ex As Exception When TypeOf ex Is EntryPointNotFoundException OrElse TypeOf ex Is DllNotFoundException
+            Return ' No user32 here (not Windows): the window keeps its close button.
+        End Try
 
         ' If the Window system menu has been initialized,remove the ‘Close’ menu item and its separator line. 
         If sysMenu.Equals(IntPtr.Zero) = False Then

@@ -25,7 +25,7 @@ Public Class FrmRegister
         End If
         W_SqliteFile = Application.StartupPath & "\OrgAn_Lite.db3"
         If W_Encrypt Then
-            StdDirSqlite = "Data Source=" & W_SqliteFile & ";New=True;Compress=True;Synchronous=Off;" & "Password=YOUR_DB_PASSWORD"
+            StdDirSqlite = "Data Source=" & W_SqliteFile & ";New=True;Compress=True;Synchronous=Off;" & "Password=DB_PASSWORD_PLACEHOLDER"
         Else
             StdDirSqlite = "Data Source=" & W_SqliteFile & ";New=True;Compress=True;Synchronous=Off"
         End If
