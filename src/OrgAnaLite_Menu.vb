@@ -544,6 +544,7 @@ Public Class OrgAnaLite_Menu
         reader = cmd.ExecuteReader
 
         If reader.HasRows Then
+            reader.Close()
             sConn.Close()
             Return True
         End If

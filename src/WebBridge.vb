@@ -150,7 +150,10 @@ Public Class WebBridge
             rsp = req.GetResponse()
             rspstream = rsp.GetResponseStream()
             rspreader = New StreamReader(rspstream)
-            Return rspreader.ReadToEnd
+            ' Closing the response frees its connection; left open, the third request to the same
+            ' server waits for a free connection until it times out.
+            GetXMLResponse = rspreader.ReadToEnd
+            rsp.Close()
         Catch e As Exception
             ' A 500 error is passed over without a message. In both branches the String function
             ' returns "False", and Connect still returns True.

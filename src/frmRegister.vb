@@ -59,6 +59,7 @@ Public Class FrmRegister
         dbDr = dbCmnd.ExecuteReader()
 
         If dbDr.HasRows Then
+            dbDr.Close()
             Conn.Close()
             Return True
         Else
