@@ -496,7 +496,7 @@ EndDeletePerson:
         W_LastUpdate = CheckDBNull(myReader("DateUpdt"), enumObjectType.StrType)
         W_Sxolio = CheckDBNull(myReader("sxolio"), enumObjectType.StrType)
         SetValues()
-
+        myReader.Close()
         SQLconnect.Close()
     End Sub
 
