@@ -13,6 +13,7 @@ Public Class StartTests
     <Fact>
     Public Sub Start_FirstTimeRegisters_SecondTimeGoesStraightToTheRefusal()
         UseDatabases()
+        Query(StdDirSqlite, "UPDATE AppTbl SET app_val = '' WHERE app_id IN ('user','cpu_id')")
         Dim rm As New Resources.ResourceManager("OrganonAnalysis_Lite_jalrolia.Resources", GetType(OrgAnaLite_Menu).Assembly)
         Dim licence As String = Nothing
         Dim register As Action(Of Form) = Sub(f) f.BeginInvoke(Sub()

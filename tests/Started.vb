@@ -10,12 +10,16 @@ Imports OrganonAnalysis_Lite_jalrolia.Global
 Friend Module Started
 
     Friend Function MainWindow(Optional status As Integer = 120, Optional lang As Integer = 1) As OrgAnaLite_Menu
+        For Each left As Form In Application.OpenForms.Cast(Of Form).ToList() ' what earlier tries left open
+            left.Dispose()
+        Next
         Dim main As New OrgAnaLite_Menu
         RemoveHandler main.Load, DirectCast([Delegate].CreateDelegate(GetType(EventHandler), main, "MainMenu_Load"), EventHandler)
         W_AppLang = lang
         Call GetType(OrgAnaLite_Menu).GetMethod("ApplyLocale", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, {If(lang = 1, "el-GR", "en-US")})
         main.ReadConfigFile("")
         UseDatabases()
+        Call GetType(OrgAnaLite_Menu).GetMethod("Rd_AppTbl", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, Nothing)
         W_Status = status
         W_ExpDate = Today.AddDays(30).ToString("yyyy/MM/dd")
         W_DaysExpired = False
