@@ -80,6 +80,7 @@ Public Class MainWindowTests
         Using New Ui(register)
             main.MenuItem_45Reg.PerformClick()
         End Using
+        cur.Dispose()
         Assert.True(W_RegResult)
         Assert.True(main.MenuItem_45Reg.Enabled)
         Assert.Equal("Eleni", Query(StdDirSqlite, "SELECT app_val FROM AppTbl WHERE app_id = 'user'").Single())

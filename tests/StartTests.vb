@@ -27,6 +27,7 @@ Public Class StartTests
                                If l IsNot Nothing Then licence = l.TxtAppName.Text & "|" & l.TxtPrsrId.Text
                            End Sub
             Application.Run(New OrgAnaLite_Menu)
+            cur.Dispose() ' the registration dialog, so that no window is left to the finalizer
             Dim culture = Threading.Thread.CurrentThread.CurrentUICulture
             Assert.Contains(rm.GetString("MMmb02", culture), ui.Seen)
             Assert.Contains(rm.GetString("Reg03", culture), ui.Seen)
