@@ -992,6 +992,7 @@ Public Class FrmLiteRepertory
 
         ' Selecting a prescribed remedy also sets W_Rmdy, so the reference window can be opened
         ' from either list.
+        If LstMedicin2Patient.SelectedIndex < 0 Then Exit Sub
         W_Rmdy = LstMedicin2Patient.SelectedItem
         W_Rmdy = W_Rmdy.Trim
 
