@@ -11,7 +11,6 @@ Imports OrganonAnalysis_Lite_jalrolia.Global
 ''' </summary>
 Public Class LibraryTests
 
-    Private Shared ReadOnly RM As New Resources.ResourceManager("OrganonAnalysis_Lite_jalrolia.Resources", GetType(OrgAnaLite_Menu).Assembly)
     Private Const Fields As String = "Εισάγετε από ένα έως τρία πεδία χωρισμένα με κόμμα."
 
     Private Shared Function Open(main As OrgAnaLite_Menu, w As String) As Form

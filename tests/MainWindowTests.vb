@@ -6,7 +6,6 @@ Imports OrganonAnalysis_Lite_jalrolia.Global
 
 Public Class MainWindowTests
 
-    Private Shared ReadOnly RM As New Resources.ResourceManager("OrganonAnalysis_Lite_jalrolia.Resources", GetType(OrgAnaLite_Menu).Assembly)
 
     <Fact>
     Public Sub Language_SwitchAsksClosesTheChildrenAndSpeaksItUntilTheNextStart()

@@ -6,7 +6,7 @@ Imports OrganonAnalysis_Lite_jalrolia.Global
 Public Class PatientsTests
 
     Private Shared Function Msg(key As String) As String
-        Return New Resources.ResourceManager("OrganonAnalysis_Lite_jalrolia.Resources", GetType(OrgAnaLite_Menu).Assembly).GetString(key)
+        Return RM.GetString(key)
     End Function
 
     ''' <summary>The main window behind the licence check, over an empty Person.db3, and the patients' window from its menu.</summary>
@@ -85,10 +85,6 @@ Public Class PatientsTests
         Pick(f, last)
         f.BtnVisits.PerformClick()
         Return Opened(Of FrmVisits)()
-    End Function
-
-    Private Shared Function Items(list As ListBox) As String()
-        Return list.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray()
     End Function
 
     ''' <summary>Answers the notes editor: keeps what it showed, types the text and returns.</summary>

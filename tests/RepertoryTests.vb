@@ -5,7 +5,6 @@ Imports OrganonAnalysis_Lite_jalrolia.Global
 ''' <summary>The repertory analysis (FrmLiteRepertory), its remedy bibliography (FrmRmdyDoc, read from the document stand-in) and the lexicon (FrmLexico), opened from the main window's menu.</summary>
 Public Class RepertoryTests
 
-    Private Shared ReadOnly RM As New Resources.ResourceManager("OrganonAnalysis_Lite_jalrolia.Resources", GetType(OrgAnaLite_Menu).Assembly)
 
     ''' <summary>The main window behind the licence check (as the program's default instance, which BtnBiblio names) and the repertory from its menu.</summary>
     Private Shared Function Repertory(ByRef main As OrgAnaLite_Menu, Optional lang As Integer = 1) As FrmLiteRepertory
@@ -21,10 +20,6 @@ Public Class RepertoryTests
     Private Shared Sub Raise(c As Control, name As String, e As EventArgs)
         c.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
     End Sub
-
-    Private Shared Function Items(list As ListBox) As String()
-        Return list.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray()
-    End Function
 
     Private Shared Function Sorted(sql As String) As String()
         Return Query(StdDirSqlite, sql).OrderBy(Function(s) s, StringComparer.Ordinal).ToArray()

@@ -14,7 +14,6 @@ Public Class StartTests
     Public Sub Start_FirstTimeRegisters_SecondTimeGoesStraightToTheRefusal()
         UseDatabases()
         Query(StdDirSqlite, "UPDATE AppTbl SET app_val = '' WHERE app_id IN ('user','cpu_id')")
-        Dim rm As New Resources.ResourceManager("OrganonAnalysis_Lite_jalrolia.Resources", GetType(OrgAnaLite_Menu).Assembly)
         Dim licence As String = Nothing
         Dim register As Action(Of Form) = Sub(f) f.BeginInvoke(Sub()
                                                                   Dim reg = DirectCast(f, FrmRegister)
@@ -76,7 +75,6 @@ Public Class LicenceAndRegisterTests
             reg.TxtUser.Text = "Nikos"
             reg.TxteMail.Text = ""
             reg.BtnOK.PerformClick()
-            Dim rm As New Resources.ResourceManager("OrganonAnalysis_Lite_jalrolia.Resources", GetType(FrmRegister).Assembly)
             Assert.Equal({rm.GetString("Reg03"), rm.GetString("Reg04")}, ui.Seen)
             Assert.False(W_RegResult)
             reg.Close()

@@ -9,6 +9,13 @@ Imports OrganonAnalysis_Lite_jalrolia.Global
 ''' </summary>
 Friend Module Started
 
+    ''' <summary>The program's own strings, as every window's RM reads them.</summary>
+    Friend ReadOnly RM As New Resources.ResourceManager("OrganonAnalysis_Lite_jalrolia.Resources", GetType(OrgAnaLite_Menu).Assembly)
+
+    Friend Function Items(list As ListBox) As String()
+        Return list.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray()
+    End Function
+
     Friend Function MainWindow(Optional status As Integer = 120, Optional lang As Integer = 1) As OrgAnaLite_Menu
         For Each left As Form In Application.OpenForms.Cast(Of Form).ToList() ' what earlier tries left open
             left.Dispose()
