@@ -3,9 +3,6 @@
 ' Run: mono WebStub.exe [port] [storeDir]. Port defaults to 8765; storeDir defaults to the folder
 ' "store" beside the exe, which the build copies there from stubs/WebStub/store. Binds 127.0.0.1 only.
 ' Requests in origin form or absolute form (through http_proxy) are routed by path alone.
-' "mono WebStub.exe open URL" is the browser stand-in (xdg-open hands it URLs through BROWSER): it
-' fetches the page, through http_proxy like the program, and logs URL and status to browser.log in
-' the temp folder.
 Imports System.Globalization
 Imports System.IO
 Imports System.Net
@@ -19,18 +16,6 @@ Module WebStub
     Private ReadOnly Tables As String() = {"MatMedica", "Lite_pdf", "Lite_PdfBooks", "Suggetions"}
 
     Sub Main(args As String())
-        If args.Length = 2 AndAlso args(0) = "open" Then
-            Dim status As String
-            Try
-                Using r As WebResponse = WebRequest.Create(args(1)).GetResponse()
-                    status = CInt(DirectCast(r, HttpWebResponse).StatusCode) & " " & r.ContentType & " " & New StreamReader(r.GetResponseStream()).ReadToEnd().Length
-                End Using
-            Catch e As WebException
-                status = e.Message
-            End Try
-            File.AppendAllText(Path.Combine(Path.GetTempPath(), "browser.log"), args(1) & " " & status & vbLf)
-            Return
-        End If
         Dim port As Integer = If(args.Length > 0, CInt(args(0)), 8765)
         Store = If(args.Length > 1, args(1), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "store"))
         Dim listener As New TcpListener(IPAddress.Loopback, port)
