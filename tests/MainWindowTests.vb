@@ -178,4 +178,26 @@ Public Class MainWindowTests
         W_PersonId = 0
         main.Close()
     End Sub
+
+    <Fact>
+    Public Sub ChildWindows_FromTheMenuHoldAllTheirControlsInTheirCascadedView()
+        For Each lang In {1, 2}
+            Dim main = MainWindow(lang:=lang)
+            W_ORGANISNOS = 0 : W_PERSONS = 0 : W_VISITS = 0 : W_PdfDOCUMENTS = 0 : W_PDF_BOOKS = 0 : W_SUGGESTIONS = 0 : W_LEXICO = 0 : W_RMDY_DOCS = 0
+            W_PersonId = 1
+            For Each item In {main.MenuItem_11, main.MenuItem_14, main.MenuItem_14a, main.MenuItem_16, main.MenuItem_17_Suggestions, main.MenuItem_18_Info, main.MenuItem_18Lex, main.MenuItem_45}
+                item.PerformClick()
+                If item Is main.MenuItem_11 Then Opened(Of FrmLiteRepertory)().BtnBiblio.PerformClick()
+            Next
+            W_PersonId = 0
+            Ui.Pump(200)
+            Assert.Equal(9, main.MdiChildren.Length)
+            For Each child In main.MdiChildren
+                For Each c As Control In child.Controls
+                    Assert.True(c.Right <= child.ClientSize.Width AndAlso c.Bottom <= child.ClientSize.Height, $"{child.Name}.{c.Name} {c.Bounds} in {child.ClientSize}")
+                Next
+            Next
+            main.Close()
+        Next
+    End Sub
 End Class

@@ -6,12 +6,10 @@ Imports OrganonAnalysis_Lite_jalrolia.Global
 Public Class RepertoryTests
 
 
-    ''' <summary>The main window behind the licence check (as the program's default instance, which BtnBiblio names) and the repertory from its menu.</summary>
+    ''' <summary>The main window behind the licence check and the repertory from its menu.</summary>
     Private Shared Function Repertory(ByRef main As OrgAnaLite_Menu, Optional lang As Integer = 1) As FrmLiteRepertory
         W_ORGANISNOS = 0 : W_RMDY_DOCS = 0 : W_Rmdy = ""
         main = MainWindow(lang:=lang)
-        Dim forms = GetType(OrgAnaLite_Menu).Assembly.GetType("OrganonAnalysis_Lite_jalrolia.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-        forms.GetType().GetField("m_OrgAnaLite_Menu").SetValue(forms, main)
         main.MenuItem_11.PerformClick()
         Return Opened(Of FrmLiteRepertory)()
     End Function

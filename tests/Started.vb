@@ -21,6 +21,9 @@ Friend Module Started
             left.Dispose()
         Next
         Dim main As New OrgAnaLite_Menu
+        ' The program's default instance, as its start makes it (FrmLiteRepertory names it).
+        Dim forms = GetType(OrgAnaLite_Menu).Assembly.GetType("OrganonAnalysis_Lite_jalrolia.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        forms.GetType().GetField("m_OrgAnaLite_Menu").SetValue(forms, main)
         RemoveHandler main.Load, DirectCast([Delegate].CreateDelegate(GetType(EventHandler), main, "MainMenu_Load"), EventHandler)
         W_AppLang = lang
         Call GetType(OrgAnaLite_Menu).GetMethod("ApplyLocale", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, {If(lang = 1, "el-GR", "en-US")})
