@@ -216,6 +216,8 @@ Public Class FrmISuggestions
     End Sub
 
     Private Sub LstTitles_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LstTitles.SelectedIndexChanged
+        ' Clearing the list for a new page or search leaves no selected item.
+        If LstTitles.SelectedIndex < 0 Then Exit Sub
         Dim item As IdText = DirectCast(LstTitles.SelectedItem, IdText)
         TxtBxTitle.Text = item.Val
     End Sub
@@ -237,8 +239,8 @@ Public Class FrmISuggestions
             msg = " Enter from one to three comma separated fields."
             msg &= vbCrLf & "Each field will have at least three characters."
         End If
-        ' Pos is the index of the last field. Only that field is checked for three characters;
-        ' earlier fields are sent as typed. "heart,liver" sends "&FldNum=2&Fld1=heart&Fld2=liver".
+        ' Pos is the index of the last field. Every field is checked for three characters and sent
+        ' URL-encoded. "heart,liver" sends "&FldNum=2&Fld1=heart&Fld2=liver".
         sArr = TxtBxSearch.Text.Split(","c)
         Pos = sArr.Length - 1
         Select Case Pos
@@ -248,21 +250,21 @@ Public Class FrmISuggestions
                     Exit Sub
                 End If
                 SrchStr = "&FldNum=" & (Pos + 1).ToString
-                SrchStr &= "&Fld1=" & sArr(0)
+                SrchStr &= "&Fld1=" & Uri.EscapeDataString(sArr(0))
             Case 1
-                If sArr(1).Length < 3 Then
+                If sArr(0).Length < 3 Or sArr(1).Length < 3 Then
                     MessageBox.Show(msg, "Find Records")
                     Exit Sub
                 End If
                 SrchStr = "&FldNum=" & (Pos + 1).ToString
-                SrchStr &= "&Fld1=" & sArr(0) & "&Fld2=" & sArr(1)
+                SrchStr &= "&Fld1=" & Uri.EscapeDataString(sArr(0)) & "&Fld2=" & Uri.EscapeDataString(sArr(1))
             Case 2
-                If sArr(2).Length < 3 Then
+                If sArr(0).Length < 3 Or sArr(1).Length < 3 Or sArr(2).Length < 3 Then
                     MessageBox.Show(msg, "Find Records")
                     Exit Sub
                 End If
                 SrchStr = "&FldNum=" & (Pos + 1).ToString
-                SrchStr &= "&Fld1=" & sArr(0) & "&Fld2=" & sArr(1) & "&Fld3=" & sArr(2)
+                SrchStr &= "&Fld1=" & Uri.EscapeDataString(sArr(0)) & "&Fld2=" & Uri.EscapeDataString(sArr(1)) & "&Fld3=" & Uri.EscapeDataString(sArr(2))
             Case Else
                 MessageBox.Show(msg & Err.Description, "Add/Del Records")
                 Exit Sub
@@ -298,6 +300,8 @@ Public Class FrmISuggestions
         ' 50.
         PageNum = Int(CntBooks / PageLen)
         If CntBooks Mod PageLen > 0 Then PageNum += 1
+        ' With no titles the last page is page 1 at offset 0.
+        If PageNum < 1 Then PageNum = 1
         CntFrom = (PageNum - 1) * PageLen
         If CntFrom > CntBooks Then CntFrom = CntBooks
         TxtPageNum.Text = PageNum.ToString

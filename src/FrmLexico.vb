@@ -130,9 +130,8 @@ Optional ByVal str1 As String = "") As Boolean
         End If
         If RBtnBgn.Checked = True Then
             slctStr = TxtSelect.Text
-            ' The empty check runs before Trim, so spaces-only text passes; after Trim it becomes
-            ' "", and "begn" then matches every row (LIKE '' || '%').
-            If slctStr = "" Then
+            ' The empty check is on the trimmed text, so spaces-only text is refused too.
+            If slctStr.Trim() = "" Then
                 MessageBox.Show(RM.GetString("Lex01"), RM.GetString("Lex00"), _
                   MessageBoxButtons.OK, _
                   MessageBoxIcon.Information)
@@ -145,7 +144,7 @@ Optional ByVal str1 As String = "") As Boolean
         End If
         If RBtnInto.Checked = True Then
             slctStr = TxtSelect.Text
-            If slctStr = "" Then
+            If slctStr.Trim() = "" Then
                 MessageBox.Show(RM.GetString("Lex02"), RM.GetString("Lex00"), _
                   MessageBoxButtons.OK, _
                   MessageBoxIcon.Information)

@@ -822,6 +822,7 @@ Public Class FrmLiteRepertory
             ChkBxEng.Checked = True
         End If
         RdRubrics()
+        RdSymptoms()
     End Sub
     Private Sub ChkBxEng_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChkBxEng.Click
 
@@ -831,6 +832,28 @@ Public Class FrmLiteRepertory
             ChkBxGrk.Checked = True
         End If
         RdRubrics()
+        RdSymptoms()
+    End Sub
+
+    ''' <summary>
+    ''' Renames the patient's symptoms into the language now chosen, in both lists, so that the
+    ''' analysis searches the name column that holds them. A name already in that language stays.
+    ''' </summary>
+    Private Sub RdSymptoms()
+        Dim SymptomItem As aaText
+        Using Cnn As New SQLite.SQLiteConnection(StdDirSqlite)
+            Cnn.Open()
+            For i = 0 To LstSymptom2Patient.Items.Count - 1
+                SymptomItem = LstSymptom2Patient.Items(i)
+                Using Cmd As New SQLite.SQLiteCommand(If(ChkBxGrk.Checked, "SELECT Name_Gr FROM Dis_Remedy WHERE Name_En = @Name", "SELECT Name_En FROM Dis_Remedy WHERE Name_Gr = @Name"), Cnn)
+                    Cmd.Parameters.AddWithValue("@Name", SymptomItem.Name)
+                    Dim Other As Object = Cmd.ExecuteScalar()
+                    If Other IsNot Nothing Then SymptomItem.Name = Other
+                End Using
+                LstSymptom2Patient.Items(i) = SymptomItem
+                W_LstSymptms.Items(i) = SymptomItem
+            Next
+        End Using
     End Sub
 
     ''' <summary>
@@ -862,9 +885,9 @@ Public Class FrmLiteRepertory
                 exist = True
             End If
         Next
-        If exist = False Then
-            ' The number is 1-based and equals the symptom's column Symp_n in the analysis grid,
-            ' so it must stay between 1 and 30.
+        ' The number is 1-based and equals the symptom's column Symp_n in the analysis grid,
+        ' so it must stay between 1 and 30: a 31st symptom is not added.
+        If exist = False And LstSymptom2Patient.Items.Count < 30 Then
             SymptomItem.aa = LstSymptom2Patient.Items.Count + 1
             SymptomItem.Name = AllSymptms.SelectedItem
             LstSymptom2Patient.Items.Add(SymptomItem)
@@ -1023,6 +1046,8 @@ Public Class FrmLiteRepertory
     ''' </summary>
     Private Sub DGV1_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles DGV1.KeyUp
 
+        ' A grid cleared or rebuilt with fewer rows has no current cell or no row DGVIdx.
+        If DGV1.CurrentCell Is Nothing Or DGVIdx >= DGV1.Rows.Count Then Exit Sub
         Select Case e.KeyCode
 
             Case Keys.Add

@@ -243,26 +243,26 @@ Public Class FrmPdfBooksLite
                     Exit Sub
                 End If
                 FldNum = 1
-                param = "&FldNum=" & FldNum.ToString & "&Fld1=" & words(0)
+                param = "&FldNum=" & FldNum.ToString & "&Fld1=" & Uri.EscapeDataString(words(0))
             Case 1
-                If words(number).Length < 3 Then
+                If words(0).Length < 3 Or words(number).Length < 3 Then
                     MessageBox.Show(SearchStr, "Find Records")
                     Exit Sub
                 End If
                 FldNum = 2
-                str1 = "&FldNum=" + FldNum.ToString + "&Fld1=" + words(0)
-                param = str1 & "&Fld2=" & words(1)
+                str1 = "&FldNum=" + FldNum.ToString + "&Fld1=" + Uri.EscapeDataString(words(0))
+                param = str1 & "&Fld2=" & Uri.EscapeDataString(words(1))
             Case 2
-                If words(number).Length < 3 Then
+                If words(0).Length < 3 Or words(1).Length < 3 Or words(number).Length < 3 Then
                     MessageBox.Show(SearchStr, "Find Records")
                     Exit Sub
                 End If
                 FldNum = 3
-                str1 = "&FldNum=" + FldNum.ToString + "&Fld1=" + words(0)
-                param = str1 & "&Fld2=" & words(1) & "&Fld3=" & words(2)
+                str1 = "&FldNum=" + FldNum.ToString + "&Fld1=" + Uri.EscapeDataString(words(0))
+                param = str1 & "&Fld2=" & Uri.EscapeDataString(words(1)) & "&Fld3=" & Uri.EscapeDataString(words(2))
             Case Else
                 MessageBox.Show(SearchStr + Err.Description + "", "Add/Del Records")
-
+                Exit Sub
         End Select
         Action = "RdPDFBookTitles"
         TblName = "Lite_PdfBooks"
@@ -343,31 +343,45 @@ Public Class FrmPdfBooksLite
             Exit Sub
         End If
         Cursor = Cursors.WaitCursor
+        ' Until the read ends the list, the search, the read and the pages take no input, so no
+        ' second read, paging or other title can start or change anything inside its waits. The
+        ' window can still be closed: that ends the waits.
+        LstTitles.Enabled = False
+        BtnTitles.Enabled = False
+        BtnAutoRead.Enabled = False
+        GroupBox1.Enabled = False
         PrgrBar.Visible = True
         PrgrBar.MarqueeAnimationSpeed = 50
         PrgrBar.Value = PrgrBar.Minimum
         PrgrBar.Style = ProgressBarStyle.Marquee
         MsgAns = ""
-        str1 = "&FileName=" + FileLoad
+        str1 = "&FileName=" + Uri.EscapeDataString(FileLoad)
         Action = "CopyPDFBook_Lite"
         ShowMessages(str1)
         TimWait = 5
         wait(TimWait)
         MsgAns = ""
-        URL = "http://www.homeo-library.example/LoadPDF3.html?F=" + FileLoad
-        Process.Start(URL)
+        URL = "http://www.homeo-library.example/LoadPDF3.html?F=" + Uri.EscapeDataString(FileLoad)
+        ' A window closed during the wait opens no page, but its copy is still deleted below.
+        If Not IsDisposed Then Process.Start(URL)
         TimWait = 25
         PrgrBar.Maximum = TimWait
         wait(TimWait)
-        TxtTimCount.Visible = True
+        If Not IsDisposed Then TxtTimCount.Visible = True
         MsgAns = ""
-        str1 = "&FileName=" + FileLoad
+        str1 = "&FileName=" + Uri.EscapeDataString(FileLoad)
         Action = "DelPDF"
         ShowMessages(str1)
+        ' A window closed during the waits has no controls left to reset.
+        If IsDisposed Then Exit Sub
         PrgrBar.Visible = False
         LblWait.Visible = False
         TxtTimCount.Visible = False
         Cursor = Cursors.Arrow
+        LstTitles.Enabled = True
+        BtnTitles.Enabled = True
+        BtnAutoRead.Enabled = True
+        GroupBox1.Enabled = True
 
     End Sub
 
@@ -426,6 +440,7 @@ Public Class FrmPdfBooksLite
     Private Sub BtnLastPage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnLastPage.Click
         PageNum = Int(CntBooks / PageLen)
         If (CntBooks Mod PageLen) > 0 Then PageNum = PageNum + 1
+        If PageNum < 1 Then PageNum = 1
         Dim params As String
         CntFrom = (PageNum - 1) * PageLen
         If CntFrom > CntBooks Then CntFrom = CntBooks
@@ -461,8 +476,9 @@ Public Class FrmPdfBooksLite
         Static startTime As Integer
         startTime = Time_1000
         Timer1.Start()
-        MsgAns = ""
-        Do While Time_1000 < (startTime + seconds)
+        ' A reply already stored ("true-" from the copy) ends the wait at once, and so does a
+        ' closed window, whose timer no longer ticks.
+        Do While Time_1000 < (startTime + seconds) And Not IsDisposed
             System.Windows.Forms.Application.DoEvents()
             If MsgAns.Contains("true-") Then Exit Do
         Loop

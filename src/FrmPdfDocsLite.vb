@@ -282,7 +282,7 @@ Public Class FrmPdfDocsLite
         arrSplStr = TxtBxSearch.Text.Split(","c)
 
         ' The Case value is the number of commas, so 0, 1 or 2 commas give one to three fields.
-        ' Only the last field is checked for the minimum of three characters.
+        ' Every field is checked for the minimum of three characters and sent URL-encoded.
         Select Case arrSplStr.Length - 1
             Case 0
                 If arrSplStr(0).Length < 3 Then
@@ -290,23 +290,24 @@ Public Class FrmPdfDocsLite
                     Exit Sub
                 End If
                 nCnt = 1
-                msgBook = "&FldNum=" + nCnt.ToString + "&Fld1=" + arrSplStr(0)
+                msgBook = "&FldNum=" + nCnt.ToString + "&Fld1=" + Uri.EscapeDataString(arrSplStr(0))
             Case 1
-                If arrSplStr(1).Length < 3 Then
+                If arrSplStr(0).Length < 3 Or arrSplStr(1).Length < 3 Then
                     MessageBox.Show(Msg, "Find Records")
                     Exit Sub
                 End If
                 nCnt = 2
-                msgBook = "&FldNum=" + nCnt.ToString + "&Fld1=" + arrSplStr(0) + "&Fld2=" + arrSplStr(1)
+                msgBook = "&FldNum=" + nCnt.ToString + "&Fld1=" + Uri.EscapeDataString(arrSplStr(0)) + "&Fld2=" + Uri.EscapeDataString(arrSplStr(1))
             Case 2
-                If arrSplStr(2).Length < 3 Then
+                If arrSplStr(0).Length < 3 Or arrSplStr(1).Length < 3 Or arrSplStr(2).Length < 3 Then
                     MessageBox.Show(Msg, "Find Records")
                     Exit Sub
                 End If
                 nCnt = 3
-                msgBook = "&FldNum=" + nCnt.ToString + "&Fld1=" + arrSplStr(0) + "&Fld2=" + arrSplStr(1) + "&Fld3=" + arrSplStr(2)
+                msgBook = "&FldNum=" + nCnt.ToString + "&Fld1=" + Uri.EscapeDataString(arrSplStr(0)) + "&Fld2=" + Uri.EscapeDataString(arrSplStr(1)) + "&Fld3=" + Uri.EscapeDataString(arrSplStr(2))
             Case Else
                 MessageBox.Show(Msg + Err.Description, "Add/Del Records")
+                Exit Sub
         End Select
 
         Action = "RdPDFTitles"
@@ -390,6 +391,13 @@ Public Class FrmPdfDocsLite
         End If
 
         Me.Cursor = Cursors.WaitCursor
+        ' Until the read ends the list, the search, the read and the pages take no input, so no
+        ' second read, paging or other title can start or change anything inside its waits. The
+        ' window can still be closed: that ends the waits.
+        LstTitles.Enabled = False
+        BtnTitles.Enabled = False
+        BtnAutoRead.Enabled = False
+        GroupBox1.Enabled = False
         PrgrBar.Visible = True
 
         PrgrBar.MarqueeAnimationSpeed = 50
@@ -397,11 +405,11 @@ Public Class FrmPdfDocsLite
         PrgrBar.Style = ProgressBarStyle.Marquee
         LblWait.Visible = True
 
-        ' The order is fixed: ask for the copy, wait 5 s, open it in the browser, wait 30 s, then
-        ' ask for the delete. The delete is sent after the wait whether or not the browser
-        ' finished loading.
+        ' The order is fixed: ask for the copy, wait up to 5 s, open it in the browser, wait 30 s,
+        ' then ask for the delete. The delete is sent after the wait whether or not the browser
+        ' finished loading, and also when the window was closed during a wait.
         MsgAns = ""
-        msgBook = "&FileName=" + FileLoad
+        msgBook = "&FileName=" + Uri.EscapeDataString(FileLoad)
 
         Action = "CopyPDF_Lite"
         TblName = "Lite_pdf"
@@ -410,8 +418,8 @@ Public Class FrmPdfDocsLite
         wait(TimWait)
 
         MsgAns = ""
-        Dim msgfld1 As String = "http://www.docs-host.example/LoadPDF3.html?F=" + FileLoad
-        System.Diagnostics.Process.Start(msgfld1)
+        Dim msgfld1 As String = "http://www.docs-host.example/LoadPDF3.html?F=" + Uri.EscapeDataString(FileLoad)
+        If Not Me.IsDisposed Then System.Diagnostics.Process.Start(msgfld1)
         TimWait = 30
         ' Matches the bar's range to the 30 ticks of the coming wait. During the 5 s wait the bar
         ' keeps whatever Maximum it already had.
@@ -419,7 +427,7 @@ Public Class FrmPdfDocsLite
         wait(TimWait)
 
         MsgAns = ""
-        msgBook = "&FileName=" + FileLoad
+        msgBook = "&FileName=" + Uri.EscapeDataString(FileLoad)
         Action = "DelPDF"
         TblName = "Lite_pdf"
         ShowMessages(msgBook)
@@ -428,23 +436,26 @@ Public Class FrmPdfDocsLite
         PrgrBar.Visible = False
         LblWait.Visible = False
         Me.Cursor = Cursors.Arrow
+        LstTitles.Enabled = True
+        BtnTitles.Enabled = True
+        BtnAutoRead.Enabled = True
+        GroupBox1.Enabled = True
 
     End Sub
 
     ''' <summary>
     ''' Counts Timer1 ticks, which come once per second because the designer sets Interval = 1000.
     ''' Time_1000 is reset first, so i is always 0 and the loop runs for "seconds" ticks. DoEvents
-    ''' lets the ticks and the UI events run while it waits.
+    ''' lets the ticks and the UI events run while it waits. A closed window ends the wait, since
+    ''' its timer no longer ticks.
     ''' </summary>
     Sub wait(ByVal seconds As Integer)
         Static i As Integer
         Time_1000 = 0
         i = Time_1000
         Timer1.Start()
-        ' Clearing MsgAns here means that only text set during the wait, and containing "true-",
-        ' can end it early.
-        MsgAns = ""
-        Do While Time_1000 < i + seconds
+        ' A reply already stored that contains "true-" (the copy's) ends the wait early.
+        Do While Time_1000 < i + seconds And Not Me.IsDisposed
             Application.DoEvents()
             If MsgAns.Contains("true-") Then
                 Exit Do
@@ -533,6 +544,8 @@ Public Class FrmPdfDocsLite
         If (CntBooks Mod PageLen) > 0 Then
             PageNum = PageNum + 1
         End If
+        ' With no titles the last page is page 1 at offset 0.
+        If PageNum < 1 Then PageNum = 1
         CntFrom = ((PageNum - 1) * PageLen)
 
         If CntFrom > CntBooks Then CntFrom = CntBooks

@@ -449,6 +449,7 @@ EndDeletePerson:
             PersonIdint = CheckDBNull(myReader("PDid"), enumObjectType.StrType)
             LstPersons.Items.Add(New PersonType(PersonIdint, FnamEtxt, LnamEtxt))
         End While
+        myReader.Close()
         SQLconnect.Close()
         If LstPersons.Items.Count > 0 Then
             ' Selecting the first row fires LstPersons_SelectedIndexChanged, which opens
@@ -682,6 +683,8 @@ EndDeletePerson:
             flag = InsertPerson()
             If flag Then
                 InsIndex = False
+                ' The new patient is the current one, so a later update or delete is his.
+                CarentPerson = New PersonType(W_PersonId, W_FName, W_LName)
             End If
         ElseIf UpDateIndex = True Then
             If CarentPerson.id = 0 Then

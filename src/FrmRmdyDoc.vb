@@ -273,7 +273,7 @@ Public Class FrmRmdyDoc
     TxtRmdy2.Text = TxtRmdy.Text
     Dim RmStr As String = TxtRmdy.Text
     Action = "Titles4Rmdy"
-    Dim PostData As String = "&Rmdy=" & RmStr
+    Dim PostData As String = "&Rmdy=" & Uri.EscapeDataString(RmStr)
     ShowMessages(PostData)
 
   End Sub
@@ -312,12 +312,12 @@ Public Class FrmRmdyDoc
     Cursor = Cursors.WaitCursor
 
     ' LstTitles always holds plain title strings, not DocsWrtrs. Title and writer are sent
-    ' together to pick one document.
+    ' together, URL-encoded, to pick one document.
     DocName = LstTitles.SelectedItem
     DocWrt = LstWrters.SelectedItem
     Action = "RdWritersDoc"
-    PostData = "&DocTitle=" & DocName
-    PostData &= "&DocWrter=" & DocWrt
+    PostData = "&DocTitle=" & Uri.EscapeDataString(DocName)
+    PostData &= "&DocWrter=" & Uri.EscapeDataString(DocWrt)
 
     ShowMessages(PostData)
     Cursor = Cursors.Arrow

@@ -212,8 +212,8 @@ VisErr1:
             Else
                 LstSymptoms.Items.Add(Symptoms)
             End If
-            TxtCntSmpt.Text = LstSymptoms.Items.Count
         End If
+        TxtCntSmpt.Text = LstSymptoms.Items.Count
 
         LstPrescription.Items.Clear()
         If Prescrptn <> Nothing Then
@@ -225,9 +225,10 @@ VisErr1:
             Else
                 LstPrescription.Items.Add(Prescrptn)
             End If
-            TxtCntPrsc.Text = LstPrescription.Items.Count
         End If
+        TxtCntPrsc.Text = LstPrescription.Items.Count
 
+        SQLiteRead.Close()
         SQLconnect.Close()
         Result = True
         GoTo VisErr1
@@ -271,6 +272,7 @@ VisErr1:
             ' copy and reusing Vis across rows is fine.
             LstVisits.Items.Add(Vis)
         End While
+        SQLiteRead.Close()
         ' Closed before the selection below, because the SelectedIndexChanged handler opens this
         ' same connection again. Closing it twice is harmless.
         SQLconnect.Close()
@@ -506,15 +508,15 @@ VisErr5:
     Public Function Update_Visit() As Boolean
 
         ' Insert mode is checked first. Edits made during an insert leave UpDateIndex False, so
-        ' one save inserts a single row.
+        ' one save inserts a single row. A save that is declined or fails keeps the form as it is.
         If InsIndex Then
-            InsertEpiskepsi()
+            If Not InsertEpiskepsi() Then Return False
             Fill_LstVisits()
             InsIndex = False
             UpDateIndex = False
             BtnIns.Enabled = True
         ElseIf UpDateIndex Then
-            UpDateVisit()
+            If Not UpDateVisit() Then Return False
             Fill_LstVisits()
             ' Reset after the refresh, because its selection sets the flag again.
             UpDateIndex = False
@@ -637,7 +639,8 @@ VisErr5:
     Private Sub BtnDel_Click(sender As Object, e As EventArgs) Handles BtnDel.Click
 
         Dim MbRslt As MsgBoxResult
-        If TxtDate.Text = "" Then
+        ' A new visit is not stored yet, so there is no visit to delete.
+        If TxtDate.Text = "" Or InsIndex Then
             MessageBox.Show(RM.GetString("VsMb06"), RM.GetString("Visits00"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
@@ -661,7 +664,8 @@ VisErr5:
 
         BtnStorVisit.Enabled = False
         Update_Visit()
-        ' Exports what the form shows after the save attempt, whether or not the save succeeded.
+        ' Exports what the form shows after the save attempt, whether or not the save succeeded;
+        ' a declined or failed save leaves the entered visit shown.
         WriteTherapy("")
         BtnStorVisit.Enabled = True
     End Sub

@@ -198,7 +198,7 @@ Module [Global]
     'Get the volume serial
     Private Declare Function GetVolumeInformation Lib "kernel32" Alias "GetVolumeInformationA" (ByVal lpRootPathName As String, ByVal lpVolumeNameBuffer As String, ByVal nVolumeNameSize As Integer, ByRef lpVolumeSerialNumber As Integer, ByRef lpMaximumComponentLength As Integer, ByRef lpFileSystemFlags As Integer, ByVal lpFileSystemNameBuffer As String, ByVal nFileSystemNameSize As Integer) As Integer
 
-    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Long)
+    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     Public Structure IdText
         Public id As Integer
@@ -217,7 +217,7 @@ Module [Global]
             Return id
         End Function
 
-        Public Function GetVal() As Long
+        Public Function GetVal() As String
             Return Val
         End Function
     End Structure ''End IdText Structure
@@ -239,7 +239,7 @@ Module [Global]
             Return aa
         End Function
 
-        Public Function GetName() As Long
+        Public Function GetName() As String
             Return Name
         End Function
     End Structure ''End aaText Structure
@@ -264,15 +264,15 @@ Module [Global]
             End If
         End Function
 
-        Public Function GetTblName() As Integer
+        Public Function GetTblName() As String
             Return TblName
         End Function
 
-        Public Function GetName_En() As Integer
+        Public Function GetName_En() As String
             Return Name_En
         End Function
 
-        Public Function GetName_Gr() As Integer
+        Public Function GetName_Gr() As String
             Return Name_Gr
         End Function
 
@@ -321,15 +321,15 @@ Module [Global]
             Return ID
         End Function
 
-        Public Function GetAbbreviation() As Integer
+        Public Function GetAbbreviation() As String
             Return Abbreviation
         End Function
 
-        Public Function GetR_Abbreviation() As Integer
+        Public Function GetR_Abbreviation() As String
             Return R_Abbreviation
         End Function
 
-        Public Function GetHolography() As Integer
+        Public Function GetHolography() As String
             Return Holography
         End Function
     End Structure 'AbbrvType
@@ -430,11 +430,11 @@ Module [Global]
             Return id
         End Function
 
-        Public Function FirstName() As Long
+        Public Function FirstName() As String
             Return FrName
         End Function
 
-        Public Function LastName() As Long
+        Public Function LastName() As String
             Return LstName
         End Function
     End Structure ''End PersonType Structure
@@ -490,11 +490,11 @@ Module [Global]
             Return Weight
         End Function
 
-        Public Function GetRemedy() As Long
+        Public Function GetRemedy() As String
             Return Remedy
         End Function
 
-        Public Function GetSymptom() As Long
+        Public Function GetSymptom() As String
             Return Symptom
         End Function
     End Structure ''End Symptom Structure
@@ -519,11 +519,11 @@ Module [Global]
             Return Cnt
         End Function
 
-        Public Function GetRemName() As Long
+        Public Function GetRemName() As String
             Return RemName
         End Function
 
-        Public Function GetVal2Srch() As Long
+        Public Function GetVal2Srch() As String
             Return Val2Srch
         End Function
     End Structure ''End RemedyType Structure

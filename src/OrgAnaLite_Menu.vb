@@ -95,7 +95,7 @@ Public Class OrgAnaLite_Menu
 
         Text = Text & "  Ver. " & My.Application.Info.Version.ToString()
 
-        ReadConfigFile("")
+        If ReadConfigFile("") = 0 Then Exit Sub
 
         Dim ExistK As Boolean = IsConnectedToInternet()
 
@@ -554,6 +554,7 @@ Public Class OrgAnaLite_Menu
                         MessageBoxButtons.OK, _
                         MessageBoxIcon.Information)
 
+        reader.Close()
         sConn.Close()
 
         Return False
@@ -561,6 +562,7 @@ Public Class OrgAnaLite_Menu
 Err_:
 
         MsgBox("Error: " & Err.Description)
+        If Not sConn Is Nothing Then sConn.Close()
 
         Return False
 
@@ -684,6 +686,7 @@ Err_:
 
                 Application.Exit()
                 Me.Close()
+                Return 0
             End If
 
         Else
@@ -695,6 +698,7 @@ Err_:
 
             Application.Exit()
             Me.Close()
+            Return 0
         End If
 
         Return 1
@@ -849,6 +853,16 @@ Err_:
 
             pFrm.Show()
             pFrm = Nothing
+        Else
+
+            For i = Application.OpenForms.Count - 1 To 0 Step -1
+                If Application.OpenForms.Item(i).Name = "FrmLiteRepertory" Then
+                    CurFrm = Application.OpenForms.Item(i)
+                    Application.OpenForms.Item(i).Activate()
+                    Exit For
+                End If
+            Next
+
         End If
 
         CurFrm.WindowState = System.Windows.Forms.FormWindowState.Normal
@@ -1003,6 +1017,16 @@ Err_:
 
             pFrm.Show()
             pFrm = Nothing
+        Else
+
+            For i = Application.OpenForms.Count - 1 To 0 Step -1
+                If Application.OpenForms.Item(i).Name = "FrmPdfDocsLite" Then
+                    CurFrm = Application.OpenForms.Item(i)
+                    Application.OpenForms.Item(i).Activate()
+                    Exit For
+                End If
+            Next
+
         End If
 
         CurFrm.WindowState = System.Windows.Forms.FormWindowState.Normal
@@ -1043,6 +1067,16 @@ Err_:
             pFrm.Show()
             pFrm = Nothing
 
+        Else
+
+            For i = Application.OpenForms.Count - 1 To 0 Step -1
+                If Application.OpenForms.Item(i).Name = "FrmISuggestions" Then
+                    CurFrm = Application.OpenForms.Item(i)
+                    Application.OpenForms.Item(i).Activate()
+                    Exit For
+                End If
+            Next
+
         End If
 
         CurFrm.WindowState = System.Windows.Forms.FormWindowState.Normal
@@ -1080,6 +1114,16 @@ Err_:
 
             pFrm.Show()
             pFrm = Nothing
+        Else
+
+            For i = Application.OpenForms.Count - 1 To 0 Step -1
+                If Application.OpenForms.Item(i).Name = "FrmPdfBooksLite" Then
+                    CurFrm = Application.OpenForms.Item(i)
+                    Application.OpenForms.Item(i).Activate()
+                    Exit For
+                End If
+            Next
+
         End If
         CurFrm.WindowState = System.Windows.Forms.FormWindowState.Normal
 
@@ -1117,6 +1161,16 @@ Err_:
 
             pFrm.Show()
             pFrm = Nothing
+        Else
+
+            For i = Application.OpenForms.Count - 1 To 0 Step -1
+                If Application.OpenForms.Item(i).Name = "FrmLexico" Then
+                    CurFrm = Application.OpenForms.Item(i)
+                    Application.OpenForms.Item(i).Activate()
+                    Exit For
+                End If
+            Next
+
         End If
         CurFrm.WindowState = System.Windows.Forms.FormWindowState.Normal
 

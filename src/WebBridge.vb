@@ -116,9 +116,9 @@ Public Class WebBridge
 
         If SendData(req, Me.PostData) Then
             ' _rsp changes only after a successful send, so a failed send leaves the previous
-            ' reply in place.
+            ' reply in place. A reply that could not be had (an error status) is Nothing.
             Me._rsp = Me.GetXMLResponse(req)
-            Return True
+            Return Me._rsp IsNot Nothing
         End If
         Return False
     End Function
@@ -155,13 +155,14 @@ Public Class WebBridge
             GetXMLResponse = rspreader.ReadToEnd
             rsp.Close()
         Catch e As Exception
-            ' A 500 error is passed over without a message. In both branches the String function
-            ' returns "False", and Connect still returns True.
+            ' A 500 error is passed over without a message. In both branches the function returns
+            ' Nothing, so Connect returns False; an error status's own response is closed too.
+            If TypeOf e Is WebException AndAlso CType(e, WebException).Response IsNot Nothing Then CType(e, WebException).Response.Close()
             If e.Message.Contains("500") Then
-                Return False
+                Return Nothing
             Else
                 MessageBox.Show(e.Message, "Send Data", MessageBoxButtons.OK)
-                Return False
+                Return Nothing
             End If
 
         End Try

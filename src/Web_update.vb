@@ -94,7 +94,14 @@ Class Web_update
 
         Dim streamReader As New StreamReader("version.txt")
 
-        receivedNewVersion = streamReader.ReadToEnd().Replace(".", "").Substring(0, 4)
+        Try
+            receivedNewVersion = streamReader.ReadToEnd().Replace(".", "").Substring(0, 4)
+        Catch e As System.Exception
+            ' A reply shorter than four digits, or not a number, ends the check with its message.
+            streamReader.Close()
+            xxx = MsgBox(e.Message, boxstyle, Tit999)
+            Exit Sub
+        End Try
 
         streamReader.Close()
 

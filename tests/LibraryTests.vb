@@ -85,7 +85,7 @@ Public Class LibraryTests
 
     <Theory>
     <InlineData("Docs", "calc", "calc,sul", "calc, sul,hep")>
-    <InlineData("Books", "notes", "notes,case", "rub,of,the")>
+    <InlineData("Books", "notes", "notes,case", "rub,the,ics")>
     <InlineData("Sugg", "notes", "rubrics,notes", "rub,not,sto")>
     Public Sub Search_ListsTheTitlesWithEveryField_AShortFieldGetsTheMessage(w As String, one As String, two As String, three As String)
         Dim main = MainWindow()
@@ -136,8 +136,7 @@ Public Class LibraryTests
     Public Sub AutoRead_CopiesThePdf_OpensItsPageInTheBrowser(w As String, host As String)
         Dim main = MainWindow()
         Dim title As String = Store(w)(1)(1)
-        Dim seen As New List(Of String)
-        Using ui As New Ui(), probe As New Timer With {.Interval = 300}
+        Using ui As New Ui()
             Dim f = Open(main, w)
             Click(f, "BtnTitles", "zzzz")
             Click(f, "BtnAutoRead")
@@ -146,19 +145,66 @@ Public Class LibraryTests
             Assert.Equal({"Βρείτε πρώτα τα έγγραφα που σας ενδιαφέρουν", "Επιλέξτε έναν τίτλο και μετά πατήστε το κουμπί ανάγνωσης"}, ui.Seen)
             DirectCast(C(f, "LstTitles"), ListBox).SelectedIndex = 1
             Assert.Equal(title, C(f, "TxtBxTitle").Text)
-            AddHandler probe.Tick, Sub()
-                                       probe.Stop()
-                                       seen.Add(Fetch(host & "/LoadPDF3.html?F=" & title))
-                                       seen.Add(Fetch(host & "/pdf/" & Uri.EscapeDataString(title & ".pdf")))
-                                   End Sub
-            probe.Start()
             ' Mono here: Process.Start(url) throws, so the job stops before its 30-second wait and DelPDF.
             Dim err = Record.Exception(Sub() Click(f, "BtnAutoRead"))
             Assert.IsType(Of Win32Exception)(err)
-            Assert.Contains("<embed src=""/pdf/" & Uri.EscapeDataString(title & ".pdf") & """", seen(0))
-            Assert.StartsWith("200 application/pdf %PDF", seen(1))
+            Assert.Contains("<embed src=""/pdf/" & Uri.EscapeDataString(title & ".pdf") & """", Fetch(host & "/LoadPDF3.html?F=" & Uri.EscapeDataString(title)))
+            Assert.StartsWith("200 application/pdf %PDF", Fetch(host & "/pdf/" & Uri.EscapeDataString(title & ".pdf")))
             f.Close()
         End Using
+        main.Close()
+    End Sub
+
+    <Theory>
+    <InlineData("Docs")>
+    <InlineData("Books")>
+    Public Sub AutoRead_ItsWaitTakesNoSecondRead_ClosingTheWindowEndsItAndTheDeleteIsStillSent(w As String)
+        Dim main = MainWindow()
+        Dim site As String = W_WebSite
+        Dim f = Open(main, w)
+        DirectCast(C(f, "LstTitles"), ListBox).SelectedIndex = 1
+        W_WebSite = site & "/none" ' the copy fails, so its 5-second wait runs whole
+        Dim took As TimeSpan
+        Try
+        Using ui As New Ui(), during As New Timer With {.Interval = 1000}, valve As New Timer With {.Interval = 9000}
+            AddHandler during.Tick, Sub()
+                                        during.Stop()
+                                        Click(f, "BtnAutoRead")
+                                        f.Close()
+                                    End Sub
+            AddHandler valve.Tick, Sub() f.GetType().GetField("Time_1000", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, 1000)
+            during.Start()
+            valve.Start()
+            Dim started As Date = Now
+            Click(f, "BtnAutoRead")
+            took = Now - started
+            Assert.Equal(2, ui.Seen.Count) ' the copy's and the delete's
+            Assert.All(ui.Seen, Sub(m) Assert.Contains("404", m))
+        End Using
+        Finally
+            W_WebSite = site
+        End Try
+        Assert.True(f.IsDisposed)
+        Assert.True(took.TotalSeconds < 4, took.ToString())
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ServerError_IsShownAndNothingIsReadFromIt()
+        Dim main = MainWindow()
+        Dim site As String = W_WebSite
+        W_WebSite = site & "/none"
+        Try
+            Using ui As New Ui()
+                Dim f = Open(main, "Sugg")
+                Assert.Equal(2, ui.Seen.Count)
+                Assert.All(ui.Seen, Sub(m) Assert.Contains("404", m))
+                Assert.Empty(Listed(f))
+                Assert.Equal("", C(f, "TxtAllTitles").Text)
+            End Using
+        Finally
+            W_WebSite = site
+        End Try
         main.Close()
     End Sub
 
@@ -234,17 +280,17 @@ Public Class LibraryTests
     <InlineData("Docs", "ca,sul")>
     <InlineData("Books", "of,the")>
     <InlineData("Sugg", "ex,rubrics")>
-    Public Sub SearchRules_OnlyTheLastFieldIsChecked_NoMatchListsNone(w As String, shortFirst As String)
+    Public Sub SearchRules_EveryFieldIsChecked_NoMatchListsNone(w As String, shortFirst As String)
         Dim main = MainWindow()
         Using ui As New Ui()
             Dim f = Open(main, w)
             Click(f, "BtnTitles", shortFirst)
-            Assert.NotEmpty(Listed(f))
-            Assert.Equal(Matching(w, shortFirst), Listed(f))
+            Assert.Empty(Listed(f))
+            Assert.StartsWith(Fields, ui.Seen.Single())
             Click(f, "BtnTitles", "calc,zzzz")
             Assert.Empty(Listed(f))
             Assert.Equal("0", C(f, "TxtCount").Text)
-            Assert.Empty(ui.Seen)
+            Assert.Single(ui.Seen)
         End Using
         main.Close()
     End Sub

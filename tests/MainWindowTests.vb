@@ -103,11 +103,14 @@ Public Class MainWindowTests
                 main.MenuItem_45UpDate.PerformClick()
                 File.WriteAllText(published, "0.9.9.9")
                 main.MenuItem_45UpDate.PerformClick()
+                File.WriteAllText(published, "new")
+                main.MenuItem_45UpDate.PerformClick()
                 Assert.Equal("Dialog_Info1", dialog)
                 Assert.Contains("version:1000", ui.Seen(0))
                 Assert.Contains("version:1001", ui.Seen(0))
                 Assert.StartsWith("Δεν υπάρχουν ενημερώσεις", ui.Seen(1))
                 Assert.StartsWith("Δεν υπάρχουν ενημερώσεις", ui.Seen(2))
+                Assert.DoesNotContain("version", ui.Seen(3))
             End Using
             Dim proxy = WebRequest.DefaultWebProxy
             WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:9")
@@ -119,6 +122,18 @@ Public Class MainWindowTests
         Finally
             File.WriteAllText(published, kept)
         End Try
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Menu_AWindowAlreadyOpenIsBroughtForward()
+        Dim main = MainWindow()
+        W_ORGANISNOS = 0 : W_LEXICO = 0
+        main.MenuItem_11.PerformClick()
+        main.MenuItem_18Lex.PerformClick()
+        main.MenuItem_11.PerformClick()
+        Assert.Equal(2, main.MdiChildren.Length)
+        Assert.IsType(Of FrmLiteRepertory)(main.ActiveMdiChild)
         main.Close()
     End Sub
 

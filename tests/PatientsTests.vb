@@ -166,6 +166,10 @@ Public Class PatientsTests
         Assert.Equal({"KOSTOPOULOU 58", "PAPAS 84"}, Rows("SELECT LName||' '||Weight FROM PData ORDER BY LName"))
         Assert.Equal("PAPAS", DirectCast(f.LstPersons.SelectedItem, PersonType).LstName)
         Assert.Equal("84", f.TxtWeight.Text)
+        AddPatient(f, "ZERVAS", "ALEKOS", weight:="75")
+        Type(f.TxtWeight, "77")
+        f.BtnUpDt.PerformClick()
+        Assert.Equal({"KOSTOPOULOU 58", "PAPAS 84", "ZERVAS 77"}, Rows("SELECT LName||' '||Weight FROM PData ORDER BY LName"))
         main.Close()
     End Sub
 
@@ -262,7 +266,7 @@ Public Class PatientsTests
         Dim v = Visits(f, "PAPAS")
         Assert.StartsWith(CStr(Today) & " ", v.TxtDate.Text)
         Assert.Empty(v.LstVisits.Items)
-        Using ui As New Ui()
+        Using ui As New Ui(DialogResult.OK, DialogResult.OK, DialogResult.No)
             Repertory({}, {})
             v.BtnAddSmptm.PerformClick()
             v.BtnAddPrsc.PerformClick()
@@ -270,6 +274,10 @@ Public Class PatientsTests
             Repertory({"HEADACHE", "FEVER", "THIRST"}, {"Bell. 30C", "Nux-v. 200C"})
             v.BtnAddSmptm.PerformClick()
             v.BtnAddSmptm.PerformClick()
+            v.BtnUpDt.PerformClick()
+            Assert.Equal(Msg("VsMb01") & " ", ui.Seen.Last())
+            Assert.Equal({"FEVER", "HEADACHE", "THIRST"}, Items(v.LstSymptoms))
+            Assert.Empty(Rows("SELECT VisitId FROM PVisits"))
             v.BtnAddPrsc.PerformClick()
             Assert.Equal({"FEVER", "HEADACHE", "THIRST"}, Items(v.LstSymptoms))
             v.LstSymptoms.SelectedItem = "THIRST"
@@ -280,7 +288,7 @@ Public Class PatientsTests
             v.TxtSxolio.Text = "First visit"
             Dim dated = v.TxtDate.Text
             v.BtnUpDt.PerformClick()
-            Assert.Equal(2, ui.Seen.Count)
+            Assert.Equal(3, ui.Seen.Count)
             Assert.Equal({"1|2|" & dated & "|FEVER_HEADACHE|Bell. 30C|First visit"}, Rows("SELECT VisitId||'|'||PersonId||'|'||DateVst||'|'||Diagnosis||'|'||Therapy||'|'||Comments FROM PVisits"))
         End Using
         Assert.Equal({v.TxtDate.Text}, Items(v.LstVisits))
@@ -321,7 +329,10 @@ Public Class PatientsTests
             Assert.Equal(3, v.LstVisits.Items.Count)
             v.LstVisits.SelectedIndex = 1
             v.BtnDel.PerformClick()
-            Assert.Equal({Msg("VsMb07") & vbCrLf & dated & " ;", Msg("VsMb07") & vbCrLf & dated & " ;"}, ui.Seen)
+            v.BtnCnsl.PerformClick()
+            v.BtnIns.PerformClick()
+            v.BtnDel.PerformClick()
+            Assert.Equal({Msg("VsMb07") & vbCrLf & dated & " ;", Msg("VsMb07") & vbCrLf & dated & " ;", Msg("VsMb06")}, ui.Seen)
             Assert.Equal(2, v.LstVisits.Items.Count)
         End Using
         Assert.Equal({"1", "2", "4"}, Rows("SELECT VisitId FROM PVisits ORDER BY VisitId"))

@@ -42,6 +42,22 @@ Public Class StartTests
             Assert.StartsWith("Η Εφαρμογή δεν Λειτουργεί.", ui.Seen(0))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Start_WithoutItsConfigFileSaysSoAndGoesNoFurther()
+        Dim cfg As String = IO.Path.Combine(Application.StartupPath, "Application.cfg")
+        IO.File.Move(cfg, cfg & ".kept")
+        W_Status = 120
+        Try
+            Using ui As New Ui()
+                Application.Run(New OrgAnaLite_Menu)
+                Assert.Equal({RM.GetString("MMmb08", Threading.Thread.CurrentThread.CurrentUICulture)}, ui.Seen)
+            End Using
+            Assert.Equal(120, W_Status) ' no licence was asked for
+        Finally
+            IO.File.Move(cfg & ".kept", cfg)
+        End Try
+    End Sub
 End Class
 
 Public Class LicenceAndRegisterTests

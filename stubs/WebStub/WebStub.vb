@@ -117,13 +117,14 @@ Module WebStub
         s.Write(data, 0, data.Length)
     End Sub
 
-    ' The body as WebBridge builds it: name=value parts joined by "&", not URL-encoded.
+    ' The body as WebBridge builds it: name=value parts joined by "&", each value URL-decoded as a
+    ' form post is (the callers encode the user's text; plain text reads the same either way).
     Private Function Form(body As String) As Dictionary(Of String, String)
         Dim f As New Dictionary(Of String, String)
         For Each part In body.Split("&"c)
             If part = "" Then Continue For
             Dim i As Integer = part.IndexOf("="c)
-            If i < 0 Then f(part) = "" Else f(part.Substring(0, i)) = part.Substring(i + 1)
+            If i < 0 Then f(part) = "" Else f(part.Substring(0, i)) = Uri.UnescapeDataString(part.Substring(i + 1).Replace("+", " "))
         Next
         Return f
     End Function
