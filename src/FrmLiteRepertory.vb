@@ -841,15 +841,14 @@ Public Class FrmLiteRepertory
     ''' </summary>
     Private Sub RdSymptoms()
         Dim SymptomItem As aaText
-        Using Cnn As New SQLite.SQLiteConnection(StdDirSqlite)
+        Using Cnn As New SQLite.SQLiteConnection(StdDirSqlite), Cmd As New SQLite.SQLiteCommand(If(ChkBxGrk.Checked, "SELECT Name_Gr FROM Dis_Remedy WHERE Name_En = @Name", "SELECT Name_En FROM Dis_Remedy WHERE Name_Gr = @Name"), Cnn)
             Cnn.Open()
+            Dim Name As SQLite.SQLiteParameter = Cmd.Parameters.Add("@Name", DbType.String)
             For i = 0 To LstSymptom2Patient.Items.Count - 1
                 SymptomItem = LstSymptom2Patient.Items(i)
-                Using Cmd As New SQLite.SQLiteCommand(If(ChkBxGrk.Checked, "SELECT Name_Gr FROM Dis_Remedy WHERE Name_En = @Name", "SELECT Name_En FROM Dis_Remedy WHERE Name_Gr = @Name"), Cnn)
-                    Cmd.Parameters.AddWithValue("@Name", SymptomItem.Name)
-                    Dim Other As Object = Cmd.ExecuteScalar()
-                    If Other IsNot Nothing Then SymptomItem.Name = Other
-                End Using
+                Name.Value = SymptomItem.Name
+                Dim Other As Object = Cmd.ExecuteScalar()
+                If Other IsNot Nothing Then SymptomItem.Name = Other
                 LstSymptom2Patient.Items(i) = SymptomItem
                 W_LstSymptms.Items(i) = SymptomItem
             Next

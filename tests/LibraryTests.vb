@@ -166,21 +166,21 @@ Public Class LibraryTests
         W_WebSite = site & "/none" ' the copy fails, so its 5-second wait runs whole
         Dim took As TimeSpan
         Try
-        Using ui As New Ui(), during As New Timer With {.Interval = 1000}, valve As New Timer With {.Interval = 9000}
-            AddHandler during.Tick, Sub()
-                                        during.Stop()
-                                        Click(f, "BtnAutoRead")
-                                        f.Close()
-                                    End Sub
-            AddHandler valve.Tick, Sub() f.GetType().GetField("Time_1000", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, 1000)
-            during.Start()
-            valve.Start()
-            Dim started As Date = Now
-            Click(f, "BtnAutoRead")
-            took = Now - started
-            Assert.Equal(2, ui.Seen.Count) ' the copy's and the delete's
-            Assert.All(ui.Seen, Sub(m) Assert.Contains("404", m))
-        End Using
+            Using ui As New Ui(), during As New Timer With {.Interval = 1000}, valve As New Timer With {.Interval = 9000}
+                AddHandler during.Tick, Sub()
+                                            during.Stop()
+                                            Click(f, "BtnAutoRead")
+                                            f.Close()
+                                        End Sub
+                AddHandler valve.Tick, Sub() f.GetType().GetField("Time_1000", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, 1000)
+                during.Start()
+                valve.Start()
+                Dim started As Date = Now
+                Click(f, "BtnAutoRead")
+                took = Now - started
+                Assert.Equal(2, ui.Seen.Count) ' the copy's and the delete's
+                Assert.All(ui.Seen, Sub(m) Assert.Contains("404", m))
+            End Using
         Finally
             W_WebSite = site
         End Try
