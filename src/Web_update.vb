@@ -34,19 +34,18 @@ Class Web_update
 
         Dim count As Integer
 
-        Dim rMsgga As System.String = ""
+        Dim Msg As System.String = ""
         Dim boxstyle As MsgBoxStyle = MsgBoxStyle.OkOnly
-        Dim Tit999 As String = "ORGANON ANALYSIS Lite"
-        Dim xxx As MsgBoxResult
+        Dim MsgTitle As String = "ORGANON ANALYSIS Lite"
 
         ' Constructs the HTTP request for the specified
         ' Internet resource.
         Dim req As System.Net.HttpWebRequest
         Try
-            req = System.Net.WebRequest.Create(uri.ToString)
+            req = System.Net.WebRequest.Create(uri)
         Catch e As System.Exception
             ' On failure the message is shown and the check ends without writing version.txt.
-            xxx = MsgBox(e.Message, boxstyle, Tit999)
+            MsgBox(e.Message, boxstyle, MsgTitle)
             Exit Sub
         End Try
 
@@ -57,7 +56,7 @@ Class Web_update
         Try
             resp = req.GetResponse
         Catch e As System.Exception
-            xxx = MsgBox(e.Message, boxstyle, Tit999)
+            MsgBox(e.Message, boxstyle, MsgTitle)
             Exit Sub
         End Try
 
@@ -99,7 +98,7 @@ Class Web_update
         Catch e As System.Exception
             ' A reply shorter than four digits, or not a number, ends the check with its message.
             streamReader.Close()
-            xxx = MsgBox(e.Message, boxstyle, Tit999)
+            MsgBox(e.Message, boxstyle, MsgTitle)
             Exit Sub
         End Try
 
@@ -107,18 +106,17 @@ Class Web_update
 
 
         If (receivedNewVersion > CInt(Application.ProductVersion.Replace(".", ""))) Then
-            rMsgga = "Η έκδοση που λειτουργεί είναι -> version:" + CInt(Application.ProductVersion.Replace(".", "")).ToString + Environment.NewLine + "Η νέα έκδοση  είναι -> version:" + (receivedNewVersion).ToString
-            xxx = MsgBox(rMsgga, boxstyle, Tit999)
+            Msg = "Η έκδοση που λειτουργεί είναι -> version:" + CInt(Application.ProductVersion.Replace(".", "")).ToString + Environment.NewLine + "Η νέα έκδοση  είναι -> version:" + (receivedNewVersion).ToString
+            MsgBox(Msg, boxstyle, MsgTitle)
             Dialog_Info1.ShowDialog()
         Else
-            rMsgga = "Δεν υπάρχουν ενημερώσεις" + Environment.NewLine + "Η έκδοση που λειτουργεί είναι -> version:" + CInt(Application.ProductVersion.Replace(".", "")).ToString + Environment.NewLine
-            xxx = MsgBox(rMsgga, boxstyle, Tit999)
+            Msg = "Δεν υπάρχουν ενημερώσεις" + Environment.NewLine + "Η έκδοση που λειτουργεί είναι -> version:" + CInt(Application.ProductVersion.Replace(".", "")).ToString + Environment.NewLine
+            MsgBox(Msg, boxstyle, MsgTitle)
         End If
         'remove it 
-        Dim StartupPath1 As String = System.Windows.Forms.Application.StartupPath()
-        Dim FileName1 As String = StartupPath1 & "\version.txt"
-        If IO.File.Exists(FileName1) Then
-            IO.File.Delete(FileName1)
+        Dim VersionFile As String = System.Windows.Forms.Application.StartupPath() & "\version.txt"
+        If IO.File.Exists(VersionFile) Then
+            IO.File.Delete(VersionFile)
         End If
 
 
