@@ -97,10 +97,10 @@ Public Class OrgAnaLite_Menu
 
         If ReadConfigFile("") = 0 Then Exit Sub
 
-        Dim ExistK As Boolean = IsConnectedToInternet()
+        Dim Connected As Boolean = IsConnectedToInternet()
 
 
-        If Not ExistK Then
+        If Not Connected Then
             MessageBox.Show(RM.GetString("MMmb01_a") & vbCrLf _
                             & RM.GetString("MMmb01_b"), _
                             "ORGANON_ANALYSIS_Lite", _
@@ -448,7 +448,6 @@ Public Class OrgAnaLite_Menu
         Dim culture_info As New Globalization.CultureInfo(locale_name)
         Dim component_resource_manager As New System.ComponentModel.ComponentResourceManager(Me.GetType())
         components = New System.ComponentModel.Container()
-        Dim component_resource_manager1 As New System.ComponentModel.ComponentResourceManager(GetType(System.Windows.Forms.MainMenu))
         ' Set the initial UI culture for this thread.
         Threading.Thread.CurrentThread.CurrentUICulture = culture_info
         Threading.Thread.CurrentThread.CurrentCulture = culture_info
@@ -525,19 +524,16 @@ Public Class OrgAnaLite_Menu
         Dim sConn As SQLiteConnection
         Dim cmd As SQLiteCommand
         Dim reader As SQLiteDataReader
-        Dim szs As String
-        Dim sqs As String
+        Dim SqlStmt As String
 
         cmd = New SQLiteCommand
 
-        szs = ""
-
         sConn = New SQLiteConnection(StdDirSqlite)
 
-        sqs = "SELECT name FROM sqlite_master WHERE type='table' AND name='AppTbl'"
+        SqlStmt = "SELECT name FROM sqlite_master WHERE type='table' AND name='AppTbl'"
 
         sConn.Open()
-        cmd.CommandText = sqs
+        cmd.CommandText = SqlStmt
         cmd.Connection = sConn
 
 
@@ -1189,7 +1185,6 @@ Err_:
 
     Private Sub MenuItem_44_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_44.Click
 
-        Dim ActChldFrm As New Collection
         Me.LayoutMdi(System.Windows.Forms.MdiLayout.Cascade)
 
     End Sub
@@ -1269,19 +1264,19 @@ Err_:
     Private Sub MenuItem_19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_19.Click
 
         Dim result As Integer
-        Dim msgba As String
+        Dim Msg As String
 
         If W_AppLang = 1 Then
 
-            msgba = "Θα τερματίσεις την εφαρμογή ?"
+            Msg = "Θα τερματίσεις την εφαρμογή ?"
 
         Else
 
-            msgba = "Stop Running and Exit ?"
+            Msg = "Stop Running and Exit ?"
 
         End If
 
-        result = MessageBox.Show(msgba, _
+        result = MessageBox.Show(Msg, _
                                  "ORGANON_ANALYSIS_Lite", _
                                  MessageBoxButtons.YesNo, _
                                  MessageBoxIcon.Question)
