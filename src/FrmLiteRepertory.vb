@@ -21,10 +21,10 @@ Public Class FrmLiteRepertory
     Dim RM As New System.Resources.ResourceManager("OrganonAnalysis_Lite_jalrolia.Resources", GetType(FrmLiteRepertory).Assembly)
 
 
-    Private Sub FrmOrganismos_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FrmLiteRepertory_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         W_ORGANISNOS = 0
     End Sub
-    Private Sub FrmOrganismos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmLiteRepertory_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If W_AppLang = 1 Then
             ChkBxGrk.Checked = True
             ChkBxEng.Checked = False
@@ -76,7 +76,7 @@ Public Class FrmLiteRepertory
     ''' remedy's grade into that symptom's column. It then recomputes every row's total grade (rate)
     ''' and the number of symptoms that row has a grade for (cover).
     ''' </summary>
-    Function FeelTable(ByVal Medicin As String, ByVal Symptom As Integer) As Integer
+    Function FillTable(ByVal Medicin As String, ByVal Symptom As Integer) As Integer
 
         Dim rate, cover As Integer
 
@@ -87,8 +87,8 @@ Public Class FrmLiteRepertory
 
             Dim str As String
             Dim tmparray() As String
-            Dim Hd As String
-            Dim beg, eloop As Integer
+            Dim RemedyName As String
+            Dim Grade, eloop As Integer
             Dim found As Boolean = False
 
             For m = 0 To LstRemedy.Items.Count - 1
@@ -97,8 +97,8 @@ Public Class FrmLiteRepertory
                 ' the integer grade and the text after it is the remedy name. CInt throws if the
                 ' grade part is not numeric, and any text after a second ">" is ignored.
                 tmparray = str.Split(">")
-                beg = CInt(tmparray(0).Trim)
-                Hd = tmparray(1)
+                Grade = CInt(tmparray(0).Trim)
+                RemedyName = tmparray(1)
 
                 eloop = DGV1.Rows.Count - 1
                 found = False
@@ -106,130 +106,130 @@ Public Class FrmLiteRepertory
                     ' Rows are matched on the exact, untrimmed remedy name, so one remedy has one
                     ' row across all symptoms. Names that differ only in spacing or case get
                     ' separate rows.
-                    If DGV1.Rows.Item(j).Cells("Holography").Value = Hd Then
+                    If DGV1.Rows.Item(j).Cells("Holography").Value = RemedyName Then
                         found = True
                         ' The symptom number picks column Symp_1 to Symp_30. A number outside 1 to
                         ' 30 writes no grade, although a row may still be added for a remedy not
                         ' yet seen.
                         Select Case Symptom
                             Case 1
-                                DGV1.Rows.Item(j).Cells("Symp_1").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_1").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_1").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 2
-                                DGV1.Rows.Item(j).Cells("Symp_2").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_2").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_2").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 3
-                                DGV1.Rows.Item(j).Cells("Symp_3").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_3").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_3").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 4
-                                DGV1.Rows.Item(j).Cells("Symp_4").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_4").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_4").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 5
-                                DGV1.Rows.Item(j).Cells("Symp_5").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_5").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_5").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 6
-                                DGV1.Rows.Item(j).Cells("Symp_6").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_6").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_6").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 7
-                                DGV1.Rows.Item(j).Cells("Symp_7").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_7").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_7").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 8
-                                DGV1.Rows.Item(j).Cells("Symp_8").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_8").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_8").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 9
-                                DGV1.Rows.Item(j).Cells("Symp_9").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_9").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_9").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 10
-                                DGV1.Rows.Item(j).Cells("Symp_10").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_10").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_10").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 11
-                                DGV1.Rows.Item(j).Cells("Symp_11").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_11").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_11").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 12
-                                DGV1.Rows.Item(j).Cells("Symp_12").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_12").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_12").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 13
-                                DGV1.Rows.Item(j).Cells("Symp_13").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_13").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_13").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 14
-                                DGV1.Rows.Item(j).Cells("Symp_14").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_14").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_14").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 15
-                                DGV1.Rows.Item(j).Cells("Symp_15").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_15").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_15").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 16
-                                DGV1.Rows.Item(j).Cells("Symp_16").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_16").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_16").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 17
-                                DGV1.Rows.Item(j).Cells("Symp_17").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_17").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_17").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 18
-                                DGV1.Rows.Item(j).Cells("Symp_18").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_18").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_18").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 19
-                                DGV1.Rows.Item(j).Cells("Symp_19").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_19").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_19").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 20
-                                DGV1.Rows.Item(j).Cells("Symp_20").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_20").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_20").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 21
-                                DGV1.Rows.Item(j).Cells("Symp_21").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_21").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_21").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 22
-                                DGV1.Rows.Item(j).Cells("Symp_22").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_22").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_22").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 23
-                                DGV1.Rows.Item(j).Cells("Symp_23").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_23").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_23").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 24
-                                DGV1.Rows.Item(j).Cells("Symp_24").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_24").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_24").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 25
-                                DGV1.Rows.Item(j).Cells("Symp_25").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_25").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_25").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 26
-                                DGV1.Rows.Item(j).Cells("Symp_26").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_26").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_26").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 27
-                                DGV1.Rows.Item(j).Cells("Symp_27").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_27").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_27").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 28
-                                DGV1.Rows.Item(j).Cells("Symp_28").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_28").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_28").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 29
-                                DGV1.Rows.Item(j).Cells("Symp_29").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_29").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_29").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             Case 30
-                                DGV1.Rows.Item(j).Cells("Symp_30").Value = beg
+                                DGV1.Rows.Item(j).Cells("Symp_30").Value = Grade
                                 DGV1.Rows(j).Cells("Symp_30").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                         End Select
                         Exit For
@@ -244,127 +244,127 @@ Public Class FrmLiteRepertory
                     DGV1.Rows.Add()
                     DGV1.Rows.Item(eloop).Cells("aa").Value = eloop + 1
                     DGV1.Rows(eloop).Cells("aa").Style.Alignment = DataGridViewContentAlignment.MiddleRight
-                    DGV1.Rows.Item(eloop).Cells("Holography").Value = Hd
+                    DGV1.Rows.Item(eloop).Cells("Holography").Value = RemedyName
 
                     Select Case Symptom
                         Case 1
-                            DGV1.Rows.Item(eloop).Cells("Symp_1").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_1").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_1").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 2
-                            DGV1.Rows.Item(eloop).Cells("Symp_2").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_2").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_2").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 3
-                            DGV1.Rows.Item(eloop).Cells("Symp_3").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_3").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_3").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 4
-                            DGV1.Rows.Item(eloop).Cells("Symp_4").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_4").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_4").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 5
-                            DGV1.Rows.Item(eloop).Cells("Symp_5").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_5").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_5").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 6
-                            DGV1.Rows.Item(eloop).Cells("Symp_6").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_6").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_6").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 7
-                            DGV1.Rows.Item(eloop).Cells("Symp_7").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_7").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_7").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 8
-                            DGV1.Rows.Item(eloop).Cells("Symp_8").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_8").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_8").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 9
-                            DGV1.Rows.Item(eloop).Cells("Symp_9").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_9").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_9").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 10
-                            DGV1.Rows.Item(eloop).Cells("Symp_10").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_10").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_10").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 11
-                            DGV1.Rows.Item(eloop).Cells("Symp_11").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_11").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_11").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 12
-                            DGV1.Rows.Item(eloop).Cells("Symp_12").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_12").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_12").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 13
-                            DGV1.Rows.Item(eloop).Cells("Symp_13").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_13").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_13").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 14
-                            DGV1.Rows.Item(eloop).Cells("Symp_14").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_14").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_14").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 15
-                            DGV1.Rows.Item(eloop).Cells("Symp_15").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_15").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_15").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 16
-                            DGV1.Rows.Item(eloop).Cells("Symp_16").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_16").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_16").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 17
-                            DGV1.Rows.Item(eloop).Cells("Symp_17").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_17").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_17").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 18
-                            DGV1.Rows.Item(eloop).Cells("Symp_18").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_18").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_18").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 19
-                            DGV1.Rows.Item(eloop).Cells("Symp_19").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_19").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_19").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 20
-                            DGV1.Rows.Item(eloop).Cells("Symp_20").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_20").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_20").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 21
-                            DGV1.Rows.Item(eloop).Cells("Symp_21").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_21").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_21").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 22
-                            DGV1.Rows.Item(eloop).Cells("Symp_22").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_22").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_22").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 23
-                            DGV1.Rows.Item(eloop).Cells("Symp_23").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_23").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_23").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 24
-                            DGV1.Rows.Item(eloop).Cells("Symp_24").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_24").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_24").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 25
-                            DGV1.Rows.Item(eloop).Cells("Symp_25").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_25").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_25").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 26
-                            DGV1.Rows.Item(eloop).Cells("Symp_26").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_26").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_26").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 27
-                            DGV1.Rows.Item(eloop).Cells("Symp_27").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_27").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_27").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 28
-                            DGV1.Rows.Item(eloop).Cells("Symp_28").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_28").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_28").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 29
-                            DGV1.Rows.Item(eloop).Cells("Symp_29").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_29").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_29").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                         Case 30
-                            DGV1.Rows.Item(eloop).Cells("Symp_30").Value = beg
+                            DGV1.Rows.Item(eloop).Cells("Symp_30").Value = Grade
                             DGV1.Rows(eloop).Cells("Symp_30").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                     End Select
                 End If
@@ -372,140 +372,140 @@ Public Class FrmLiteRepertory
         End If
 
         TxtAnalCnt.Text = DGV1.Rows.Count
-        Dim i, loop1 As Integer
+        Dim i As Integer
 
         ' Totals are rebuilt for every row on each call, not only for rows touched by this
         ' symptom, so after the last call for the last symptom they are final.
         If DGV1.Rows.Count > 0 Then
             For i = 0 To DGV1.Rows.Count - 1
-                loop1 = 0
+                rate = 0
                 cover = 0
 
                 ' An empty cell holds Nothing, which compares as 0 under VB late binding, so a
                 ' symptom a remedy does not appear under adds nothing. Example: grades 3 and 2
                 ' under two symptoms and blank elsewhere give rate 5 and cover 2.
                 If DGV1.Rows.Item(i).Cells("Symp_1").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_1").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_1").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_2").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_2").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_2").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_3").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_3").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_3").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_4").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_4").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_4").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_5").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_5").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_5").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_6").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_6").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_6").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_7").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_7").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_7").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_8").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_8").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_8").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_9").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_9").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_9").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_10").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_10").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_10").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_11").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_11").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_11").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_12").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_12").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_12").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_13").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_13").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_13").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_14").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_14").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_14").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_15").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_15").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_15").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_16").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_16").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_16").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_17").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_17").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_17").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_18").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_18").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_18").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_19").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_19").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_19").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_20").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_20").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_20").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_21").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_21").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_21").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_22").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_22").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_22").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_23").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_23").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_23").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_24").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_24").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_24").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_25").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_25").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_25").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_26").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_26").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_26").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_27").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_27").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_27").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_28").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_28").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_28").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_29").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_29").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_29").Value
                     cover = cover + 1
                 End If
                 If DGV1.Rows.Item(i).Cells("Symp_30").Value > 0 Then
-                    loop1 = loop1 + DGV1.Rows.Item(i).Cells("Symp_30").Value
+                    rate = rate + DGV1.Rows.Item(i).Cells("Symp_30").Value
                     cover = cover + 1
                 End If
 
-                DGV1.Rows.Item(i).Cells("rate").Value = loop1
+                DGV1.Rows.Item(i).Cells("rate").Value = rate
                 DGV1.Rows(i).Cells("rate").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                 DGV1.Rows.Item(i).Cells("cover").Value = cover
@@ -791,7 +791,7 @@ Public Class FrmLiteRepertory
 
 
         DGV1.RowHeadersVisible = False
-        ' AllowUserToAddRows must stay False. FeelTable treats Rows.Count - 1 as the last real row
+        ' AllowUserToAddRows must stay False. FillTable treats Rows.Count - 1 as the last real row
         ' and adds new rows there, so an extra new-record row would shift every index.
         DGV1.AllowUserToAddRows = False
         DGV1.AllowUserToDeleteRows = False
@@ -859,7 +859,7 @@ Public Class FrmLiteRepertory
     ''' Loads the remedies of the clicked rubric into the hidden LstRemedy buffer. A null selection
     ''' is passed as the empty string.
     ''' </summary>
-    Private Sub LstSymptms_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AllSymptms.SelectedIndexChanged
+    Private Sub AllSymptms_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AllSymptms.SelectedIndexChanged
         Dim Rubric As String
         Rubric = AllSymptms.SelectedItem
         RdMedicine(Rubric)
@@ -985,7 +985,7 @@ Public Class FrmLiteRepertory
         DGV1.Rows.Clear()
         For rubric = 0 To LstSymptom2Patient.Items.Count - 1
             SymptomItem = LstSymptom2Patient.Items(rubric)
-            FeelTable(SymptomItem.Name, SymptomItem.aa)
+            FillTable(SymptomItem.Name, SymptomItem.aa)
         Next
 
         ' Rate cells hold Integer values, so the descending sort is numeric. It puts the remedy
@@ -1069,7 +1069,7 @@ Public Class FrmLiteRepertory
     End Sub
     Private Sub BtnBiblio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnBiblio.Click
 
-        Dim W_Top, W_Left As Integer
+        Dim X, Y As Integer
         Dim CurForm As Form
 
         If W_RMDY_DOCS > 0 Then
@@ -1099,9 +1099,9 @@ Public Class FrmLiteRepertory
         ' The window is placed near the bottom-right corner of the MDI client area. Example:
         ' client 1200x800, form 400x300, 3D border 2x2 gives left 1200-(400+4+18)=778 and top
         ' 800-(300+4+35)=461.
-        W_Left = OrgAnaLite_Menu.ClientSize.Width - (CurForm.Width + System.Windows.Forms.SystemInformation.Border3DSize.Width * 2 + 18)
-        W_Top = OrgAnaLite_Menu.ClientSize.Height - (CurForm.Height + System.Windows.Forms.SystemInformation.Border3DSize.Height * 2 + 35)
-        CurForm.Location = New Point(W_Left, W_Top)
+        X = OrgAnaLite_Menu.ClientSize.Width - (CurForm.Width + System.Windows.Forms.SystemInformation.Border3DSize.Width * 2 + 18)
+        Y = OrgAnaLite_Menu.ClientSize.Height - (CurForm.Height + System.Windows.Forms.SystemInformation.Border3DSize.Height * 2 + 35)
+        CurForm.Location = New Point(X, Y)
 
         CurForm.Show()
         CurForm = Nothing

@@ -268,17 +268,17 @@ Public Class RepertoryTests
     End Sub
 
     <Fact>
-    Public Sub FeelTable_OneRowPerRemedy_TotalsAndCoverageOverEveryColumn_ANumberPast30GradesNothing()
+    Public Sub FillTable_OneRowPerRemedy_TotalsAndCoverageOverEveryColumn_ANumberPast30GradesNothing()
         Dim main As OrgAnaLite_Menu = Nothing
         Dim f = Repertory(main, 2)
-        f.FeelTable("Fever", 1)
-        Assert.Equal(1, f.FeelTable("Nausea", 30))
-        Assert.Equal(0, f.FeelTable("Anxiety", 31))
+        f.FillTable("Fever", 1)
+        Assert.Equal(1, f.FillTable("Nausea", 30))
+        Assert.Equal(0, f.FillTable("Anxiety", 31))
         Dim filled = Grid(f, 1, 30)
         Assert.Equal({"Bell.|3||3|1", "Bry.|2||2|1", "Ars.|2|2|4|2", "Puls.|1|2|3|2", "Phos.|1|1|2|2", "Nux-v.||3|3|1", "Calc.|||0|0", "Lyc.|||0|0"}, filled)
         f.DGV1.Rows(0).Cells("Symp_17").Value = 2
-        f.FeelTable("N/A", 2)
-        f.FeelTable(Nothing, 2)
+        f.FillTable("N/A", 2)
+        f.FillTable(Nothing, 2)
         Assert.Equal("Bell.|3|2||5|2", Grid(f, 1, 17, 30)(0))
         Assert.Equal(filled.Skip(1), Grid(f, 1, 30).Skip(1))
         main.Close()
