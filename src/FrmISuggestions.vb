@@ -77,8 +77,8 @@ Public Class FrmISuggestions
     End Function
     Private Sub ShowMessages(ByVal View As String)
         Dim ret As String
-        Dim xCmd As New WebBridge
-        With xCmd
+        Dim WebBr As New WebBridge
+        With WebBr
             .URL = W_WebSite & "/ReadDocs_jalrolia.php"
             If W_PreFix = "hzeysi" Then .DbName = W_PreFix & "_regdb"
             .TblName = TblName

@@ -25,12 +25,9 @@ Public Class FrmPdfBooksLite
     Dim PageNum As Integer = 0
     Dim MaxPage As Integer = 0
     ' Reference to the “ResourceManager”.
-    ''' <summary>
-    ''' +Reference to the “ResourceManager”.
-    ''' </summary>
     Dim RM As New System.Resources.ResourceManager("OrganonAnalysis_Lite_jalrolia.Resources", GetType(FrmPdfBooksLite).Assembly)
 
-    Private Sub FrmPdfDocs_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmPdfBooksLite_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         NoDblClk = False
         If W_AppLang = 1 Then
             ToolTip1.ToolTipTitle = "Χρήσιμες Πληροφορίες Ομοιοπαθητικής"
@@ -43,7 +40,7 @@ Public Class FrmPdfBooksLite
         CountTitles()
     End Sub
 
-    Private Sub FrmPdfDocs_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub FrmPdfBooksLite_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         W_PDF_BOOKS = 0
     End Sub
 
@@ -90,7 +87,6 @@ Public Class FrmPdfBooksLite
     End Function
 
     Private Sub ShowMessages(ByVal View As String)
-        Dim bSuccess As Boolean
         Dim ErrorText As String
         Dim Linker As New WebBridge
         With Linker
@@ -99,12 +95,11 @@ Public Class FrmPdfBooksLite
                 .DbName = W_PreFix & "_regdb"
             End If
             .TblName = TblName
-            .Action() = Action
+            .Action = Action
             .PostData = "view=" + View
             Select Case Action
                 Case "papardeles"
-                    bSuccess = .Connect
-                    If bSuccess Then
+                    If .Connect Then
                         ErrorText = .XMLResponse()
                         If ErrorText.Contains("Successful") = True Then
                             MessageBox.Show(RM.GetString("DocMb01"), RM.GetString("OrgAnal"), MessageBoxButtons.OK)
@@ -114,55 +109,46 @@ Public Class FrmPdfBooksLite
                         Exit Sub
                     End If
                 Case "RdWrNames"
-                    bSuccess = .Connect
-                    If bSuccess Then
+                    If .Connect Then
                         Exit Sub
                     End If
                 Case "RdPDFTitles"
-                    bSuccess = .Connect
-                    If bSuccess Then
+                    If .Connect Then
                         CreateTitleList(.XMLResponse())
                         Exit Sub
                     End If
                 Case "RdPDFBookTitles"
-                    bSuccess = .Connect
-                    If bSuccess Then
+                    If .Connect Then
                         CreateTitleList(.XMLResponse())
                         Exit Sub
                     End If
                 Case "PagePDFBookTitles"
-                    bSuccess = .Connect
-                    If bSuccess Then
+                    If .Connect Then
                         CreateTitleList(.XMLResponse())
                         Exit Sub
                     End If
                 Case "CountPDFBookTitles"
-                    bSuccess = .Connect
-                    If bSuccess Then
+                    If .Connect Then
                         CreateBooksCount(.XMLResponse())
                         Exit Sub
                     End If
                 Case "CopyPDF"
-                    bSuccess = .Connect
-                    If bSuccess Then
+                    If .Connect Then
                         CreateDocText(.XMLResponse())
                         Exit Sub
                     End If
                 Case "CopyPDFBook"
-                    bSuccess = .Connect
-                    If bSuccess Then
+                    If .Connect Then
                         CreateDocText(.XMLResponse())
                         Exit Sub
                     End If
                 Case "CopyPDFBook_Lite"
-                    bSuccess = .Connect
-                    If bSuccess Then
+                    If .Connect Then
                         CreateDocText(.XMLResponse())
                         Exit Sub
                     End If
                 Case "DelPDF"
-                    bSuccess = .Connect
-                    If bSuccess Then
+                    If .Connect Then
                         CreateDocText(.XMLResponse())
                         Exit Sub
                     End If
@@ -186,7 +172,7 @@ Public Class FrmPdfBooksLite
         If XMLString.Contains("0 results") = True Then
             TxtCount.Text = 0
         Else
-            Dim x As IdText
+            Dim TitleItem As IdText
             Dim Docid As String
             Dim DocTitle As String
 
@@ -196,9 +182,9 @@ Public Class FrmPdfBooksLite
             For Each Node As XmlNode In Nodes
                 Docid = Node.SelectSingleNode("DocId").InnerText
                 DocTitle = Node.SelectSingleNode("DocTitle").InnerText
-                x.id = Docid
-                x.Val = DocTitle
-                Me.LstTitles.Items.Add(x)
+                TitleItem.id = Docid
+                TitleItem.Val = DocTitle
+                Me.LstTitles.Items.Add(TitleItem)
                 If W_Status = 100 Then
                     If LstTitles.Items.Count >= 5 Then
                         MessageBox.Show(RM.GetString("DocMb05"), RM.GetString("OrgAnal"), MessageBoxButtons.OK)
@@ -220,7 +206,6 @@ Public Class FrmPdfBooksLite
         Dim FldNum As Integer
         Dim param As String = ""
         Dim SearchStr As String
-        Dim str1 As String
         If ExamDaysExpired() Then
             Close()
             Exit Sub
@@ -250,16 +235,14 @@ Public Class FrmPdfBooksLite
                     Exit Sub
                 End If
                 FldNum = 2
-                str1 = "&FldNum=" + FldNum.ToString + "&Fld1=" + Uri.EscapeDataString(words(0))
-                param = str1 & "&Fld2=" & Uri.EscapeDataString(words(1))
+                param = "&FldNum=" & FldNum.ToString & "&Fld1=" & Uri.EscapeDataString(words(0)) & "&Fld2=" & Uri.EscapeDataString(words(1))
             Case 2
                 If words(0).Length < 3 Or words(1).Length < 3 Or words(number).Length < 3 Then
                     MessageBox.Show(SearchStr, "Find Records")
                     Exit Sub
                 End If
                 FldNum = 3
-                str1 = "&FldNum=" + FldNum.ToString + "&Fld1=" + Uri.EscapeDataString(words(0))
-                param = str1 & "&Fld2=" & Uri.EscapeDataString(words(1)) & "&Fld3=" & Uri.EscapeDataString(words(2))
+                param = "&FldNum=" & FldNum.ToString & "&Fld1=" & Uri.EscapeDataString(words(0)) & "&Fld2=" & Uri.EscapeDataString(words(1)) & "&Fld3=" & Uri.EscapeDataString(words(2))
             Case Else
                 MessageBox.Show(SearchStr + Err.Description + "", "Add/Del Records")
                 Exit Sub
@@ -315,31 +298,31 @@ Public Class FrmPdfBooksLite
 
     Private Sub LstTitles_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LstTitles.SelectedIndexChanged
 
-        Dim x As IdText
+        Dim TitleItem As IdText
 
-        x = LstTitles.SelectedItem
-        TxtBxTitle.Text = x.Val
-        FileLoad = x.Val
+        TitleItem = LstTitles.SelectedItem
+        TxtBxTitle.Text = TitleItem.Val
+        FileLoad = TitleItem.Val
     End Sub
 
     Private Sub BtnAutoRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAutoRead.Click
-        Dim str1 As String
-        Dim msg1 As String
-        Dim msg2 As String
+        Dim params As String
+        Dim msgSlct As String
+        Dim msgSrch As String
         Dim URL As String
         If W_AppLang = 1 Then
-            msg1 = "Επιλέξτε έναν τίτλο και μετά πατήστε το κουμπί ανάγνωσης"
-            msg2 = "Βρείτε πρώτα τα έγγραφα που σας ενδιαφέρουν"
+            msgSlct = "Επιλέξτε έναν τίτλο και μετά πατήστε το κουμπί ανάγνωσης"
+            msgSrch = "Βρείτε πρώτα τα έγγραφα που σας ενδιαφέρουν"
         Else
-            msg1 = "Select a title, and then press the button to read"
-            msg2 = "Find the documents that interest you first"
+            msgSlct = "Select a title, and then press the button to read"
+            msgSrch = "Find the documents that interest you first"
         End If
         If LstTitles.Items.Count = 0 Then
-            MessageBox.Show(msg2, "Read Document", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msgSrch, "Read Document", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
         If (LstTitles.SelectedIndex = -1) Or (TxtBxTitle.Text.Length = 0) Then
-            MessageBox.Show(msg1, "Read Document", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msgSlct, "Read Document", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
         Cursor = Cursors.WaitCursor
@@ -355,9 +338,9 @@ Public Class FrmPdfBooksLite
         PrgrBar.Value = PrgrBar.Minimum
         PrgrBar.Style = ProgressBarStyle.Marquee
         MsgAns = ""
-        str1 = "&FileName=" + Uri.EscapeDataString(FileLoad)
+        params = "&FileName=" + Uri.EscapeDataString(FileLoad)
         Action = "CopyPDFBook_Lite"
-        ShowMessages(str1)
+        ShowMessages(params)
         TimWait = 5
         wait(TimWait)
         MsgAns = ""
@@ -369,9 +352,9 @@ Public Class FrmPdfBooksLite
         wait(TimWait)
         If Not IsDisposed Then TxtTimCount.Visible = True
         MsgAns = ""
-        str1 = "&FileName=" + Uri.EscapeDataString(FileLoad)
+        params = "&FileName=" + Uri.EscapeDataString(FileLoad)
         Action = "DelPDF"
-        ShowMessages(str1)
+        ShowMessages(params)
         ' A window closed during the waits has no controls left to reset.
         If IsDisposed Then Exit Sub
         PrgrBar.Visible = False
@@ -455,7 +438,7 @@ Public Class FrmPdfBooksLite
 
     Private Sub BtnGoToPage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnGoToPage.Click
         Dim PageSel As Integer
-        If TxtGotoPage.Text.Length > 0 Then PageSel = CInt(Val(TxtGotoPage.Text))
+        If TxtGotoPage.Text.Length > 0 Then PageSel = Val(TxtGotoPage.Text)
         If (PageSel < 1) Or (PageSel > MaxPage) Then
             MessageBox.Show(RM.GetString("DocMb06") & " " + MaxPage.ToString, RM.GetString("DocMb00"), MessageBoxButtons.OK)
         Else

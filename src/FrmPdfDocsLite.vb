@@ -34,22 +34,22 @@ Public Class FrmPdfDocsLite
     End Sub
 
     Private Sub FrmPdfDocs_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim prmtgr, prmtgr1 As String
-        prmtgr = "  Η ORGANON MATERIA MEDICA είναι μία αποθήκη δεδομένων στην οποία βρίσκονται πληροφορίες για 3.969 ομοιοπαθητικά φάρμακα. Μπορείτε να βρείτε πληροφορίες στα Ελληνικά και στα Αγγλικά."
-        prmtgr += ControlChars.CrLf + "  Σε αυτήν έχουν περιληφθεί οι φαρμακολογίες των J.T. Kent, W. Boericke, H. Clarke, T.F. Allen, C. Hering, S.H. Talcot, E.B. Nash, A. Lippe, C.M. Boger και του Νικολάου Πετρίδη."
-        prmtgr += ControlChars.CrLf + "  Οι συνολικοί φάκελοι φαρμακολογίας είναι 7.617. Κάθε φάκελος περιέχει τη συγγραφή ενός συγγραφέα για ένα φάρμακο. Ο συνολικός αριθμός σελίδων της ORGANON MATERIA MEDICA είναι πάνω από 150.000 σελίδες από τις οποίες πάνω από 136.500 σελίδες αφορούν την σειρά Σημειώσεις Ομοιοπαθητικής Φαρμακολογίας του Ν. Πετρίδη."
-        prmtgr += ControlChars.CrLf + "  Η παρούσα έκδοση ORGANON MATERIA MEDICA Lite περιλαμβάνει μόνο ένα μέρος από την πλήρη έκδοση."
+        Dim PromotGr, PromotEn As String
+        PromotGr = "  Η ORGANON MATERIA MEDICA είναι μία αποθήκη δεδομένων στην οποία βρίσκονται πληροφορίες για 3.969 ομοιοπαθητικά φάρμακα. Μπορείτε να βρείτε πληροφορίες στα Ελληνικά και στα Αγγλικά."
+        PromotGr += ControlChars.CrLf + "  Σε αυτήν έχουν περιληφθεί οι φαρμακολογίες των J.T. Kent, W. Boericke, H. Clarke, T.F. Allen, C. Hering, S.H. Talcot, E.B. Nash, A. Lippe, C.M. Boger και του Νικολάου Πετρίδη."
+        PromotGr += ControlChars.CrLf + "  Οι συνολικοί φάκελοι φαρμακολογίας είναι 7.617. Κάθε φάκελος περιέχει τη συγγραφή ενός συγγραφέα για ένα φάρμακο. Ο συνολικός αριθμός σελίδων της ORGANON MATERIA MEDICA είναι πάνω από 150.000 σελίδες από τις οποίες πάνω από 136.500 σελίδες αφορούν την σειρά Σημειώσεις Ομοιοπαθητικής Φαρμακολογίας του Ν. Πετρίδη."
+        PromotGr += ControlChars.CrLf + "  Η παρούσα έκδοση ORGANON MATERIA MEDICA Lite περιλαμβάνει μόνο ένα μέρος από την πλήρη έκδοση."
 
-        prmtgr1 = "  ORGANON MATERIA MEDICA is a data warehouse containing information on 3.969 homeopathic medicines. You can find information in Greek and English."
-        prmtgr1 += ControlChars.CrLf + "  This includes the pharmacologies of J.T. Kent, W. Boericke, H. Clarke, T.F. Allen, C. Hering, S.H. Talcot, E.B. Nash, A. Lippe, C.M. Boger and Nikolaos Petridis."
-        prmtgr1 += ControlChars.CrLf + "  The total number of pharmacology files is 7.617. Εach dossier contains an author's description of a drug. The total number of pages of ORGANON MATERIA MEDICA is approximately more than 150.000 pages, of which more than 136.500 relate to the series Notes on Homeopathic Materia Medica by N. Petridis."
-        prmtgr1 += ControlChars.CrLf + "  The present ORGANON MATERIA MEDICA Lite version contains only a part of the full version."
+        PromotEn = "  ORGANON MATERIA MEDICA is a data warehouse containing information on 3.969 homeopathic medicines. You can find information in Greek and English."
+        PromotEn += ControlChars.CrLf + "  This includes the pharmacologies of J.T. Kent, W. Boericke, H. Clarke, T.F. Allen, C. Hering, S.H. Talcot, E.B. Nash, A. Lippe, C.M. Boger and Nikolaos Petridis."
+        PromotEn += ControlChars.CrLf + "  The total number of pharmacology files is 7.617. Εach dossier contains an author's description of a drug. The total number of pages of ORGANON MATERIA MEDICA is approximately more than 150.000 pages, of which more than 136.500 relate to the series Notes on Homeopathic Materia Medica by N. Petridis."
+        PromotEn += ControlChars.CrLf + "  The present ORGANON MATERIA MEDICA Lite version contains only a part of the full version."
 
         ' Language 1 shows the Greek text; any other value shows the English text.
         If [Global].W_AppLang = 1 Then
-            RtxtBxPromot.Text = prmtgr
+            RtxtBxPromot.Text = PromotGr
         Else
-            RtxtBxPromot.Text = prmtgr1
+            RtxtBxPromot.Text = PromotEn
         End If
 
         NoDblClk = False
@@ -153,10 +153,10 @@ Public Class FrmPdfDocsLite
     ''' no message.
     ''' </summary>
     Private Sub ShowMessages(ByVal [View] As String)
-        Dim ObjTrmndt As WebBridge = New WebBridge
+        Dim WebBr As WebBridge = New WebBridge
         Dim ResMsg As String
 
-        With ObjTrmndt
+        With WebBr
             .URL = [Global].W_WebSite + "/ReadDocs_jalrolia.php"
             .TblName = TblName
             .Action = Action
@@ -418,8 +418,8 @@ Public Class FrmPdfDocsLite
         wait(TimWait)
 
         MsgAns = ""
-        Dim msgfld1 As String = "http://www.docs-host.example/LoadPDF3.html?F=" + Uri.EscapeDataString(FileLoad)
-        If Not Me.IsDisposed Then System.Diagnostics.Process.Start(msgfld1)
+        Dim URL As String = "http://www.docs-host.example/LoadPDF3.html?F=" + Uri.EscapeDataString(FileLoad)
+        If Not Me.IsDisposed Then System.Diagnostics.Process.Start(URL)
         TimWait = 30
         ' Matches the bar's range to the 30 ticks of the coming wait. During the 5 s wait the bar
         ' keeps whatever Maximum it already had.
