@@ -4,8 +4,8 @@ Public Class FrmPersons
     Private CmpEponimia_Currency As Integer
     Private SQLconnect As New SQLite.SQLiteConnection
     Private SQLiteCommand As SQLite.SQLiteCommand
-    Private CarentPerson As PersonType
-    Private CurentName As String
+    Private CurrentPerson As PersonType
+    Private CurrentName As String
     Private RM As New Resources.ResourceManager("OrganonAnalysis_Lite_jalrolia.Resources", GetType(FrmPersons).Assembly)
 
     Private Sub FrmPersons_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -195,10 +195,6 @@ Public Class FrmPersons
         Dim cmd As New SQLite.SQLiteCommand 'Command for SQL
         Dim Modalities As String
         Dim Datetxt As String
-        Dim d As New Date
-        d = DateTime.Today
-        Dim gg As String
-        gg = d.ToString("yyyy-MM-dd")
         Dim Result As Boolean = False
         Dim StrSQLiteCom As String
 
@@ -248,12 +244,12 @@ Public Class FrmPersons
         End If
         ' Each modality is followed by "__". Items A and B give "A__B__"; an empty list gives "".
         For i = 0 To W_Modalities.Items.Count - 1 Step 1
-            Modalities = Modalities + CStr(W_Modalities.Items(i).ToString & "__")
+            Modalities = Modalities + W_Modalities.Items(i).ToString & "__"
         Next
 
         'Formating Dates
 
-        Datetxt = gg
+        Datetxt = DateTime.Today.ToString("yyyy-MM-dd")
 
         'Construct insert query
         'Used to execute
@@ -306,13 +302,9 @@ EndInsertPerson:
     Private Function UpDatePerson(ByVal Id As Integer) As Boolean
         Dim SQLiteCommand1 As New SQLite.SQLiteCommand
         Dim Modalities As String
-        Dim d As New Date
-        d = DateTime.Today
-        On Error GoTo ErrUpDtParamDT
-        Dim qstr, deTxt As String
+        On Error GoTo ErrUpDatePerson
+        Dim qstr As String
         Dim Result As Boolean = False
-        Dim gg As String
-        gg = d.ToString("yyyy-MM-dd")
         ' GetValues runs before the last-name check, so the globals hold the form's values even
         ' when the update is refused.
         GetValues()
@@ -322,7 +314,7 @@ EndInsertPerson:
             W_FName = "N/A"
         End If
         For i = 0 To W_Modalities.Items.Count - 1 Step 1
-            Modalities = Modalities + CStr(W_Modalities.Items(i).ToString & "__")
+            Modalities = Modalities + W_Modalities.Items(i).ToString & "__"
         Next
         If TxtLName.Text = "" Then
             MessageBox.Show(RM.GetString("PerMb01"), RM.GetString("Persons00"), MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -336,9 +328,6 @@ EndInsertPerson:
         SQLiteCommand1.Connection = SQLconnect
         SQLiteCommand1.CommandText = qstr
         SQLiteCommand1.ExecuteNonQuery()
-        'Formating Dates
-        deTxt = gg
-
         qstr = "UPDATE PData SET "
         qstr = qstr & " LName=@LName ,"
         qstr = qstr & "FName= @FName ,"
@@ -364,7 +353,7 @@ EndInsertPerson:
         SQLiteCommand1.ExecuteNonQuery()
         Result = True
         GoTo EndUpDatePerson
-ErrUpDtParamDT:
+ErrUpDatePerson:
 
         'A serious Error here
         MessageBox.Show(Err.Number & "  " & Err.Description)
@@ -379,7 +368,7 @@ EndUpDatePerson:
     Public Function DeletePerson(ByVal Id As Integer) As Boolean
         Dim SQLiteCommand1 As New SQLite.SQLiteCommand
 
-        On Error GoTo ErrDeleteCopType
+        On Error GoTo ErrDeletePerson
 
         ' The PVisits rows are deleted only if deleting the PData row raised no error. On an error
         ' the function returns False.
@@ -397,7 +386,7 @@ EndUpDatePerson:
 
         DeletePerson = True
         GoTo EndDeletePerson
-ErrDeleteCopType:
+ErrDeletePerson:
         MessageBox.Show(Err.Number & "  " & Err.Description)
         'A serious fault here
         SQLconnect.Close()
@@ -409,7 +398,7 @@ EndDeletePerson:
     Private Sub Fill_LstPerson(ByVal Onoma As String)
         Dim SQLiteCommand1 As New SQLite.SQLiteCommand
         Dim PersonIdint As Integer
-        Dim LnamEtxt, FnamEtxt, StrSQLiteCom As String
+        Dim LNameTxt, FNameTxt, StrSQLiteCom As String
         Dim myReader As SQLite.SQLiteDataReader
 
         ' RBtn1 matches surnames that start with the text ("PAP" gives "PAP%"). RBtn2 matches
@@ -444,10 +433,10 @@ EndDeletePerson:
         myReader = SQLiteCommand1.ExecuteReader
         While myReader.Read
 
-            LnamEtxt = CheckDBNull(myReader("LName"), enumObjectType.StrType)
-            FnamEtxt = CheckDBNull(myReader("FName"), enumObjectType.StrType)
+            LNameTxt = CheckDBNull(myReader("LName"), enumObjectType.StrType)
+            FNameTxt = CheckDBNull(myReader("FName"), enumObjectType.StrType)
             PersonIdint = CheckDBNull(myReader("PDid"), enumObjectType.StrType)
-            LstPersons.Items.Add(New PersonType(PersonIdint, FnamEtxt, LnamEtxt))
+            LstPersons.Items.Add(New PersonType(PersonIdint, FNameTxt, LNameTxt))
         End While
         myReader.Close()
         SQLconnect.Close()
@@ -456,7 +445,7 @@ EndDeletePerson:
             ' SQLconnect again to load that person, so this must stay after the Close above.
             LstPersons.SelectedIndex = 0
         End If
-        TxtCnt.Text = CStr(LstPersons.Items.Count)
+        TxtCnt.Text = LstPersons.Items.Count
     End Sub
     'Load Person
     Private Sub Load_Form_Persons()
@@ -517,17 +506,17 @@ EndDeletePerson:
     End Sub
 
     Private Sub TxtWeight_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtWeight.KeyPress
-        Dim keyentry As String = "0123456789" & Chr(8)
+        Dim keyentry As String = "0123456789" & ControlChars.Back
         UpDateIndex = True
         BtnUpDt.Enabled = True
         BtnDel.Enabled = False
-        ' Only digits and backspace (Chr(8)) reach the box. The edit is flagged even when a key is
+        ' Only digits and backspace reach the box. The edit is flagged even when a key is
         ' rejected.
         If keyentry.IndexOf(e.KeyChar) = -1 Then e.Handled = True
     End Sub
 
     Private Sub TxtHght_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtHght.KeyPress
-        Dim keyentry As String = "0123456789" & Chr(8)
+        Dim keyentry As String = "0123456789" & ControlChars.Back
         UpDateIndex = True
         BtnUpDt.Enabled = True
         BtnDel.Enabled = False
@@ -564,8 +553,8 @@ EndDeletePerson:
 
     Private Sub LstPersons_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LstPersons.SelectedIndexChanged
         If LstPersons.SelectedIndex >= 0 Then
-            CarentPerson = LstPersons.SelectedItem
-            W_PersonId = CarentPerson.id
+            CurrentPerson = LstPersons.SelectedItem
+            W_PersonId = CurrentPerson.id
             ' In insert mode a list selection does not overwrite the fields being typed.
             If InsIndex = False Then
                 Load_Form_Persons()
@@ -679,22 +668,18 @@ EndDeletePerson:
         ' Insert mode takes priority. An update runs only when a field has changed since the last
         ' save.
         If InsIndex = True Then
-            Dim flag As Boolean
-            flag = InsertPerson()
-            If flag Then
+            If InsertPerson() Then
                 InsIndex = False
                 ' The new patient is the current one, so a later update or delete is his.
-                CarentPerson = New PersonType(W_PersonId, W_FName, W_LName)
+                CurrentPerson = New PersonType(W_PersonId, W_FName, W_LName)
             End If
         ElseIf UpDateIndex = True Then
-            If CarentPerson.id = 0 Then
+            If CurrentPerson.id = 0 Then
                 MessageBox.Show(RM.GetString("PerMb05_a") & vbCrLf & RM.GetString("PerMb05_b"), RM.GetString("Persons00"), MessageBoxButtons.OK, MessageBoxIcon.Question)
             Else
-                Dim flag As Boolean
-                flag = UpDatePerson(CarentPerson.id)
-                If flag Then
+                If UpDatePerson(CurrentPerson.id) Then
                     Dim temp As PersonType
-                    CurID = CarentPerson.id
+                    CurID = CurrentPerson.id
                     ' The list is refilled with the current search, and the updated person is
                     ' reselected by id.
                     Fill_LstPerson(TxtSlct.Text)
@@ -721,15 +706,15 @@ EndDeletePerson:
     End Sub
 
     Private Sub BtnDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDel.Click
-        If CarentPerson.id = 0 Then
+        If CurrentPerson.id = 0 Then
             MessageBox.Show(RM.GetString("PerMb06"), RM.GetString("Persons00"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
         Dim empdlg As DialogResult
-        empdlg = MessageBox.Show(RM.GetString("PerMb07_a") & vbCrLf & RM.GetString("PerMb07_b") & CarentPerson.LstName, RM.GetString("Persons00"), MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+        empdlg = MessageBox.Show(RM.GetString("PerMb07_a") & vbCrLf & RM.GetString("PerMb07_b") & CurrentPerson.LstName, RM.GetString("Persons00"), MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         Me.Cursor = Cursors.WaitCursor
         If empdlg = System.Windows.Forms.DialogResult.Yes Then
-            DeletePerson(CarentPerson.id)
+            DeletePerson(CurrentPerson.id)
             Fill_LstPerson(TxtSlct.Text)
             InsIndex = False
             UpDateIndex = False
@@ -763,21 +748,21 @@ EndDeletePerson:
         CurFrm.MdiParent = OrgAnaLite_Menu
         CurFrm.Show()
 
-        Dim R1 = CurFrm
+        Dim pFrm = CurFrm
 
-        R1.MaximizeBox = False
-        R1.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedSingle
-        R1.MdiParent = OrgAnaLite_Menu
-        R1.StartPosition = FormStartPosition.Manual
+        pFrm.MaximizeBox = False
+        pFrm.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedSingle
+        pFrm.MdiParent = OrgAnaLite_Menu
+        pFrm.StartPosition = FormStartPosition.Manual
         ' The window is placed near the bottom-right of OrgAnaLite_Menu's client area. With a
         ' client width of 1200, a form width of 600 and a border width of 2, X = 1200 - (600 + 4 +
         ' 5) = 591. Y uses a 60-pixel margin instead of 5.
-        Dim X As Int32 = OrgAnaLite_Menu.ClientSize.Width - (R1.Width + SystemInformation.Border3DSize.Width * 2 + 5)
-        Dim Y As Int32 = OrgAnaLite_Menu.ClientSize.Height - (R1.Height + SystemInformation.Border3DSize.Height * 2 + 60)
+        Dim X As Int32 = OrgAnaLite_Menu.ClientSize.Width - (pFrm.Width + SystemInformation.Border3DSize.Width * 2 + 5)
+        Dim Y As Int32 = OrgAnaLite_Menu.ClientSize.Height - (pFrm.Height + SystemInformation.Border3DSize.Height * 2 + 60)
 
-        R1.Location = New Point(X, Y)
-        R1.Show()
-        R1 = Nothing
+        pFrm.Location = New Point(X, Y)
+        pFrm.Show()
+        pFrm = Nothing
         CurFrm.WindowState = FormWindowState.Normal
         Me.LayoutMdi(MdiLayout.Cascade)
 

@@ -8,8 +8,8 @@ Public Class FrmVisits
     Dim SQLconnect As New SQLiteConnection
 
     Dim SQLiteCommand As SQLiteCommand
-    Dim CarentPerson As PersonType
-    Dim CurentName As String
+    Dim CurrentPerson As PersonType
+    Dim CurrentName As String
     Dim Dat As String
     Dim Tim As String
     Dim SelctdVisit As IdText
@@ -89,28 +89,28 @@ Public Class FrmVisits
         Dim MbRslt As MsgBoxResult
         Dim SQLiteCmd As New SQLiteCommand
         Dim SQLiteCmd_2 As New SQLiteCommand
-        Dim svctr As Integer
+        Dim NewId As Integer
         ' Answering Yes continues, and an empty list is stored as an empty string.
         If LstSymptoms.Items.Count < 1 Or LstPrescription.Items.Count < 1 Then
             MbRslt = MessageBox.Show(RM.GetString("VsMb01") & " ", RM.GetString("Visits00") & " ", MessageBoxButtons.YesNo, MessageBoxIcon.Error)
             If MbRslt = MsgBoxResult.No Then Return False
         End If
         Dim SQLstr As String = ""
-        Dim Symps As String = ""
+        Dim Symptoms As String = ""
         If LstSymptoms.Items.Count > 0 Then
             For ctr = 0 To LstSymptoms.Items.Count - 1
-                Symps &= LstSymptoms.Items(ctr) & "_"
+                Symptoms &= LstSymptoms.Items(ctr) & "_"
             Next
             ' Drops the trailing separator: "A", "B" becomes "A_B_", then "A_B". Fill_AVisit
             ' splits on "_", so an item containing "_" reloads as several items.
-            Symps = Symps.Substring(0, Symps.Length - 1)
+            Symptoms = Symptoms.Substring(0, Symptoms.Length - 1)
         End If
-        Dim Meth As String = ""
+        Dim Prescrptn As String = ""
         If LstPrescription.Items.Count > 0 Then
             For ctr = 0 To LstPrescription.Items.Count - 1
-                Meth &= LstPrescription.Items(ctr) & "_"
+                Prescrptn &= LstPrescription.Items(ctr) & "_"
             Next
-            Meth = Meth.Substring(0, Meth.Length - 1)
+            Prescrptn = Prescrptn.Substring(0, Prescrptn.Length - 1)
         End If
         Dim Result As Boolean = False
         ' From here any failure shows the error, closes the connection and returns False.
@@ -135,21 +135,21 @@ Public Class FrmVisits
 
         While SQLiteRead.Read
             If CheckDBNull(SQLiteRead(0), enumObjectType.StrType) = "N/A" Then
-                svctr = 0
+                NewId = 0
             Else
-                svctr = CheckDBNull(SQLiteRead(0), enumObjectType.StrType)
+                NewId = CheckDBNull(SQLiteRead(0), enumObjectType.StrType)
 
             End If
 
         End While
         ' Ids come from the whole table, not per person. When PVisits is empty, MAX gives NULL, so
         ' the first id is 1. When MAX is 7, the new row gets 8.
-        svctr = svctr + 1
+        NewId = NewId + 1
 
         SQLiteRead.Close()
 
         SQLstr = "INSERT INTO PVisits  (VisitId, PersonId,  DateVst, Diagnosis, Therapy, Comments) "
-        SQLstr = SQLstr & "VALUES (" & svctr & ", " & W_PersonId & ", "
+        SQLstr = SQLstr & "VALUES (" & NewId & ", " & W_PersonId & ", "
 
         SQLstr = SQLstr & " @DateVst ,"
         SQLstr = SQLstr & " @Diagnosis ,"
@@ -160,19 +160,19 @@ Public Class FrmVisits
         SQLiteCmd_2.Connection = SQLconnect
         SQLiteCmd_2.CommandText = SQLstr
         SQLiteCmd_2.Parameters.AddWithValue("@DateVst", TxtDate.Text)
-        SQLiteCmd_2.Parameters.AddWithValue("@Diagnosis", Symps.ToString)
-        SQLiteCmd_2.Parameters.AddWithValue("@Therapy", Meth.ToString)
-        SQLiteCmd_2.Parameters.AddWithValue("@Comments", TxtSxolio.Text.ToString)
+        SQLiteCmd_2.Parameters.AddWithValue("@Diagnosis", Symptoms)
+        SQLiteCmd_2.Parameters.AddWithValue("@Therapy", Prescrptn)
+        SQLiteCmd_2.Parameters.AddWithValue("@Comments", TxtSxolio.Text)
 
         SQLiteCmd_2.ExecuteNonQuery()
         Result = True
         IncChngbx()
-        GoTo VisErr1
+        GoTo VisEnd
 VisErr:
         MessageBox.Show(Err.Number & "  " & Err.Description, RM.GetString("Visits00") & " ")
         SQLconnect.Close()
         Return Result
-VisErr1:
+VisEnd:
         SQLconnect.Close()
         Return Result
     End Function
@@ -231,12 +231,12 @@ VisErr1:
         SQLiteRead.Close()
         SQLconnect.Close()
         Result = True
-        GoTo VisErr1
+        GoTo VisEnd
 VisErr:
         MessageBox.Show(Err.Number & "  " & Err.Description, RM.GetString("Visits00") & " ")
         SQLconnect.Close()
         Return Result
-VisErr1:
+VisEnd:
         SQLconnect.Close()
         Return Result
     End Function
@@ -280,12 +280,12 @@ VisErr1:
         TxtVstCnt.Text = LstVisits.Items.Count
 
         Result = True
-        GoTo VisErr1
+        GoTo VisEnd
 VisErr:
         MessageBox.Show(Err.Number & "  " & Err.Description, RM.GetString("Visits00") & " ")
         SQLconnect.Close()
         Return Result
-VisErr1:
+VisEnd:
         SQLconnect.Close()
         Return Result
     End Function
@@ -345,12 +345,12 @@ VisErr1:
         SQLitecmd_2.ExecuteNonQuery()
         Result = True
         IncChngbx()
-        GoTo VisErr1
+        GoTo VisEnd
 VisErr:
         MessageBox.Show(Err.Number & "  " & Err.Description, RM.GetString("Visits00") & " ")
         SQLconnect.Close()
         Return Result
-VisErr1:
+VisEnd:
         SQLconnect.Close()
         Return Result
 
@@ -360,7 +360,7 @@ VisErr1:
         Dim SQLitecmd_2 As New SQLiteCommand
         Dim SQLstr As String
 
-        On Error GoTo VisErr4
+        On Error GoTo VisErr
         SQLconnect.Open()
 
         SQLstr = "PRAGMA journal_mode = TRUNCATE"
@@ -378,12 +378,12 @@ VisErr1:
         LstSymptoms.Items.Clear()
         LstPrescription.Items.Clear()
         TxtDate.Text = ""
-        GoTo VisErr5
-VisErr4:
+        GoTo VisEnd
+VisErr:
         MessageBox.Show(Err.Number & "  " & Err.Description)
         SQLconnect.Close()
         Return Result
-VisErr5:
+VisEnd:
         SQLconnect.Close()
         Return Result
 
@@ -405,9 +405,8 @@ VisErr5:
         If Not System.IO.Directory.Exists(DirTherapyName) Then System.IO.Directory.CreateDirectory(DirTherapyName)
 
 
-        Dim strVerseFn As String
         Dim FlTxt As String
-        Dim StrToRead As String
+        Dim Header As String
         Dim Ext As String = ""
         Dim DefaultFlName As String
 
@@ -415,9 +414,9 @@ VisErr5:
         Ext = ".txt"
 
         If W_AppLang = 1 Then
-            StrToRead = TxtLName.Text & "  " & TxtFName.Text & vbCrLf & "Επίσκεψη " & TxtDate.Text
+            Header = TxtLName.Text & "  " & TxtFName.Text & vbCrLf & "Επίσκεψη " & TxtDate.Text
         Else
-            StrToRead = TxtLName.Text & "  " & TxtFName.Text & vbCrLf & "Visit " & TxtDate.Text
+            Header = TxtLName.Text & "  " & TxtFName.Text & vbCrLf & "Visit " & TxtDate.Text
         End If
 
         If W_FName = "" And W_LName = "" Then
@@ -437,14 +436,12 @@ VisErr5:
         End If
 
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            strVerseFn = SaveFileDialog1.FileName
-
-            FlTxt = strVerseFn
+            FlTxt = SaveFileDialog1.FileName
 
             ' Overwrites an existing file. The default StreamWriter encoding is UTF-8, which keeps
             ' the Greek headings.
             Dim MyWriter1 As New System.IO.StreamWriter(FlTxt)
-            MyWriter1.WriteLine(StrToRead)
+            MyWriter1.WriteLine(Header)
             ' WriteLine(vbCrLf) ends two lines, so each pair of these calls leaves four line
             ' breaks.
             MyWriter1.WriteLine(vbCrLf)
