@@ -114,7 +114,7 @@ Optional ByVal str1 As String = "") As Boolean
             ' above.
             TxtMedCnt.Text = LstLexis.Items.Count
         Catch ex As Exception
-            MessageBox.Show(CType(Err.Number, String) & "  " & Err.Description, RM.GetString("Lex00"))
+            MessageBox.Show(Err.Number & "  " & Err.Description, RM.GetString("Lex00"))
             Dbconn.Close()
         End Try
         ' Returns True even when the query failed, so callers cannot tell success from the result.
@@ -160,7 +160,7 @@ Optional ByVal str1 As String = "") As Boolean
 
     Private Sub LstLexis_SelectedIndexChanged(ByVal sender As Object, _
 ByVal e As System.EventArgs) Handles LstLexis.SelectedIndexChanged
-        Dim Tbl As TblLexico = CType(LstLexis.SelectedItem, TblLexico)
+        Dim Tbl As TblLexico = LstLexis.SelectedItem
 
         ' W_Lang = 1 (Greek list) shows the English term, and 2 shows the Greek. Changing the
         ' check box without a new search switches which field is shown for the current list.

@@ -1,12 +1,12 @@
 Imports System.Xml
 Imports System.Resources
 
-''' <summary>
-''' Holds one search result. ToString returns DocName so that a ListBox holding these shows the
-''' title.
-''' </summary>
 Public Class FrmRmdyDoc
 
+  ''' <summary>
+  ''' Holds one search result. ToString returns DocName so that a ListBox holding these shows the
+  ''' title.
+  ''' </summary>
   Public Structure DocsWrtrs
     Public id As String
     Public DocName As String
@@ -271,9 +271,8 @@ Public Class FrmRmdyDoc
       Exit Sub
     End If
     TxtRmdy2.Text = TxtRmdy.Text
-    Dim RmStr As String = TxtRmdy.Text
     Action = "Titles4Rmdy"
-    Dim PostData As String = "&Rmdy=" & Uri.EscapeDataString(RmStr)
+    Dim PostData As String = "&Rmdy=" & Uri.EscapeDataString(TxtRmdy.Text)
     ShowMessages(PostData)
 
   End Sub
